@@ -1,0 +1,55 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents y2_value As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Point_Type As System.Windows.Forms.ComboBox
+    Friend WithEvents LineDot As System.Windows.Forms.RadioButton
+    Friend WithEvents Up As ToolStripButton
+    Friend WithEvents Down As ToolStripButton
+    Friend WithEvents AutoStack As ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents Normalizar As ToolStripButton
+    Friend WithEvents Norm_All As ToolStripButton
+    Friend WithEvents CheckUpdateToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents MenuPrintSetup As ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As SaveFileDialog
+    Friend WithEvents ExportDataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents Save_Cont As ToolStripMenuItem
+    Friend WithEvents SaveButton As ToolStripButton
+    Friend WithEvents SaveRichText As Button
+    Friend WithEvents ComboFont As ComboBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents ComboSize As ComboBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents CheckHighlight As CheckBox
+    Friend WithEvents LineSize As NumericUpDown
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents ComboBackgroud As ComboBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents ComboGrid As ComboBox
+    Friend WithEvents Default_color As Button
+    Friend WithEvents Save_colors As Button
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents Integrate As ToolStripButton
+    Friend WithEvents NormalizeToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents NormalizeAllToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents IntegrateToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckAssociationsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents RichTextBox1 As RichTextBox
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents Split As ToolStripMenuItem
+    Friend WithEvents CutBeforePositionToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CutAfterPositionToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents Cut_Left As ToolStripButton
+    Friend WithEvents Cut_right As ToolStripButton
+    Friend WithEvents Split_Data As ToolStripButton
+    Friend WithEvents DataTool As ToolStripMenuItem
+End Class
