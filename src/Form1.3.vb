@@ -33,7 +33,7 @@ Partial Public Class Form1
 
         Dim Series_toRemove As Series
         Series_toRemove = Chart1.Series.Item(Series_list.Text)
-        Remove_series(Series_toRemove)
+        Clean_series(Series_toRemove)
 
     End Sub
 
@@ -295,7 +295,7 @@ Partial Public Class Form1
 10:
     End Sub
 
-    Private Sub Normalizar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Normalizar.Click
+    Private Sub Normalizar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Normalizar.Click, NormalizeToolStripMenuItem.Click
         On Error GoTo 10
         Dim ScaleUni As Boolean
         Series_list.Refresh()

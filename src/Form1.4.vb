@@ -13,7 +13,7 @@ Partial Public Class Form1
     ''' highlighted series is drawn at 10x the spinner value and the others at 4x. For a value of 2,
     ''' that gives 20 and 8.
     ''' </summary>
-    Public Sub Series_Size(ByVal Erros As Boolean)
+    Public Sub Series_Size(Optional ByVal Erros As Boolean = False)
         Erros = False
         On Error GoTo 10
         For i As Integer = 1 To CountSeries
@@ -394,7 +394,7 @@ Definir:
         CutAfterPositionToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub Split_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Split.Click
+    Private Sub Split_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SplitToolStripMenuItem.Click
         Split_Menu.Visible = True
         Load_Split()
     End Sub

@@ -800,12 +800,12 @@ Partial Public Class Form1
 
         Check_Data_Int()
     End Sub
-    Private Sub TextBox5_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub TextBox5_DoubleClick(sender As Object, e As EventArgs) Handles TextBox5.DoubleClick
         TextBox5.Text = val2str(x_pos)
         Check_Data_Int()
 
     End Sub
-    Private Sub TextBox6_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub TextBox6_DoubleClick(sender As Object, e As EventArgs) Handles TextBox6.DoubleClick
         TextBox6.Text = val2str(x_pos)
         Check_Data_Int()
 

@@ -49,7 +49,7 @@ Partial Public Class Form1
 
 			End If
 
-			If Baseline_Select.Text = "Two Points In Segments" Or Baseline_Select.Text = "Polynomial" Then
+			If Baseline_Select.Text = "Two Points in Segments" Or Baseline_Select.Text = "Polynomial" Then
 
 				If TextBox1.Text = "" Then
 					nopoint = False

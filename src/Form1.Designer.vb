@@ -44,7 +44,7 @@ Partial Class Form1
     Friend WithEvents RichTextBox1 As RichTextBox
     Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
     Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
-    Friend WithEvents Split As ToolStripMenuItem
+    Friend WithEvents SplitToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents CutBeforePositionToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents CutAfterPositionToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As ToolStripSeparator

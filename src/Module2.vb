@@ -246,7 +246,7 @@ Module Module2
         Erros = True
     End Sub
 
-    Public Sub Scale_Format(ByVal Erros As Boolean)
+    Public Sub Scale_Format(Optional ByVal Erros As Boolean = False)
         Dim Maximo, Minimo As Double
         On Error GoTo 10
         ' The axes are recalculated first, so the view limits read below match the data now
