@@ -55,7 +55,7 @@ Partial Class AboutForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(300, 108)
+        Me.ClientSize = New System.Drawing.Size(300, 125)
         Me.ControlBox = False
         Me.Controls.Add(Me.OK)
         Me.Controls.Add(Me.Built)

@@ -1190,7 +1190,7 @@ Public Class Open_file
                 If iii = 0 Then
                     Key = strFileName(0)
                 Else
-                    If Trim(strFileName(iii)) <> "" Or Trim(strFileName(iii)) <> " " Then
+                    If Trim(strFileName(iii)) <> "" And Trim(strFileName(iii)) <> " " Then
                         Key = Key + " ; " + strFileName(iii)
                     End If
                 End If

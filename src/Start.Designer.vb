@@ -65,7 +65,7 @@ Partial Class Start
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(400, 133)
+        Me.ClientSize = New System.Drawing.Size(400, 150)
         Me.ControlBox = False
         Me.Controls.Add(Me.Decline)
         Me.Controls.Add(Me.Accept)

@@ -54,7 +54,7 @@ Partial Class UpdateForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(400, 103)
+        Me.ClientSize = New System.Drawing.Size(400, 120)
         Me.ControlBox = False
         Me.Controls.Add(Me.Close_Update)
         Me.Controls.Add(Me.Download)

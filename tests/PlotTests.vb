@@ -1,0 +1,77 @@
+Imports EasyGraph2
+
+''' <summary>The plot's look and view: scales, reversal, zoom, mouse readout, and the dialogs on the plot.</summary>
+<Collection("App")>
+Public Class PlotTests
+
+    Private ReadOnly Square As String = App.DataFile("square.txt", Function(x) x * x)
+
+    <Fact>
+    Public Sub Log_scale_and_reversed_axis_change_what_the_axis_reports()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    Dim middle = f.Chart1.Height \ 2
+                    Dim linear = f.Chart1.ChartAreas(0).AxisY.PixelPositionToValue(middle)
+                    f.ComboYscale.Text = "Logarithmic"
+                    Assert.True(f.Chart1.ChartAreas(0).AxisY.IsLogarithmic)
+                    Assert.True(f.Chart1.ChartAreas(0).AxisY.PixelPositionToValue(middle) < linear / 2)
+                    f.ComboYscale.Text = "Linear"
+                    Assert.False(f.Chart1.ChartAreas(0).AxisY.IsLogarithmic)
+
+                    Dim left = f.Chart1.ChartAreas(0).AxisX.PixelPositionToValue(f.Chart1.Width \ 4)
+                    f.CheckInvX.Checked = True
+                    Assert.True(f.Chart1.ChartAreas(0).AxisX.PixelPositionToValue(f.Chart1.Width \ 4) > 25)
+                    Assert.True(left < 25)
+                    f.CheckInvX.Checked = False
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Zoom_out_restores_the_full_range()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    f.Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(10, 20)
+                    Assert.Equal(10.0, f.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMinimum)
+                    f.ToolStripZoomOut.PerformClick()
+                    Assert.Equal(1.0, f.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMinimum)
+                    Assert.Equal(50.0, f.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMaximum)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Status_bar_follows_the_mouse_in_data_units()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    Dim move = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    move.Invoke(f.Chart1, {New MouseEventArgs(MouseButtons.None, 0, f.Chart1.Width \ 2, f.Chart1.Height \ 2, 0)})
+                    Dim x = Val(f.x_value.Text.Replace("x =", ""))
+                    Assert.InRange(x, 2.0, 49.0)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Limits_legend_and_release_notes_dialogs_open()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    Dim forms = EasyGraph2.My.MyProject.Forms
+                    f.ToolStripButton3.PerformClick()
+                    Assert.True(forms.ChartLimits.Visible)
+                    Assert.Equal(2500.0, Val(forms.ChartLimits.Ymax.Text))
+                    forms.ChartLimits.Cancel.PerformClick()
+
+                    f.ToolStripButton2.PerformClick()
+                    Assert.Equal(SeriesName(1), forms.Edit_Legend.ListBox.Items(0))
+                    Assert.False(f.Enabled)
+                    forms.Edit_Legend.Cancel.PerformClick()
+                    Assert.True(f.Enabled)
+
+                    f.ReleaseNotesToolStripMenuItem.PerformClick()
+                    Assert.Contains("2.1.24", forms.Release_Notes.RichTextBox1.Text)
+                    forms.Release_Notes.Close()
+                End Sub)
+    End Sub
+End Class
