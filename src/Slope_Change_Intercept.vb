@@ -234,7 +234,6 @@ Module Slope_Change_Intercept
         Dim incra As Double, x1 As Double, y1 As Double, y2 As Double
         Dim x2 As Double
 
-        If Form1.CheckBox2.Checked Then
             'Desenha a reta 1
             If Form1.Series_Exist("Line 1") Then
                 Form1.Chart1.Series("Line 1").Points.Clear()
@@ -254,7 +253,6 @@ Module Slope_Change_Intercept
                 Form1.Chart1.Series("Line 2").ChartType = DataVisualization.Charting.SeriesChartType.FastLine
                 Form1.Chart1.Series("Line 2").BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Dash
             End If
-        End If
 
         ' The visible X range is sampled in 200 steps, e.g. 0 to 10 gives a step of 0.05.
         incra = Math.Abs(x_ma - x_mi) / 200

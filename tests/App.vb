@@ -47,20 +47,23 @@ Public Class App
         End Try
     End Function
 
-    ''' <summary>Runs action on the program's thread, clicking button in each message box it opens.</summary>
-    Public Shared Sub Run(action As Action, Optional button As String = "OK")
+    ''' <summary>
+    ''' Runs action on the program's thread, clicking button in each message box it opens and
+    ''' typing input into each input box.
+    ''' </summary>
+    Public Shared Sub Run(action As Action, Optional button As String = "OK", Optional input As String = "")
         Dim r = Form().BeginInvoke(action)
         For i = 1 To 1200
             If r.IsCompleted Then Exit For
             Thread.Sleep(50)
-            Answer(button)
+            Answer(button, input)
         Next
         If Not r.IsCompleted Then Throw New TimeoutException("The program did not finish: a dialog stays open.")
         Form().EndInvoke(r)
     End Sub
 
-    ''' <summary>Clicks button in the open message box, if one is open.</summary>
-    Private Shared Function Answer(button As String) As Boolean
+    ''' <summary>Clicks button in the open message box, or types input into the open input box.</summary>
+    Private Shared Function Answer(button As String, Optional input As String = "") As Boolean
         Dim forms As Form()
         Try
             forms = Application.OpenForms.Cast(Of Form).ToArray()
@@ -75,6 +78,12 @@ Public Class App
                         Return True
                     End If
                 Next
+            ElseIf box.GetType() Is GetType(Form) AndAlso box.IsHandleCreated Then
+                box.Invoke(Sub()
+                               box.Controls.OfType(Of TextBox).First().Text = input
+                               box.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                           End Sub)
+                Return True
             End If
         Next
         Return False

@@ -41,6 +41,8 @@ Public Class SeriesTests
                     Assert.Equal(2, CountSeries)
                     Assert.Equal(2, f.Series_list.Items.Count)
                     Assert.Equal(2500.0, f.Chart1.ChartAreas(0).AxisY.Maximum)
+                    f.Series_list.SelectedIndex = 0
+                    Assert.Equal(SeriesName(1), f.Series_list.Text)
                 End Sub)
     End Sub
 

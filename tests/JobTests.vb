@@ -1,0 +1,174 @@
+Imports EasyGraph2
+
+''' <summary>One test a job of the Edit, Data and Calculation menus, as the program runs it.</summary>
+<Collection("App")>
+Public Class JobTests
+
+    Private ReadOnly Line As String = App.DataFile("line.txt", Function(x) 2 * x)
+    Private ReadOnly Square As String = App.DataFile("square.txt", Function(x) x * x)
+
+    Private Shared Function Ys(f As Form1, name As String) As Double()
+        Return f.Chart1.Series(name).Points.Cast(Of DataVisualization.Charting.DataPoint).Select(Function(p) p.YValues(0)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Normalize_maps_the_series_onto_0_to_1()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub() f.Normalizar.PerformClick(), "Yes")
+        App.Run(Sub()
+                    Assert.Equal(0.0, Ys(f, SeriesName(1)).Min())
+                    Assert.Equal(1.0, Ys(f, SeriesName(1)).Max())
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Cut_before_removes_the_points_below_the_x_typed()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub()
+                    PosX = -100
+                    PosY = -100
+                    f.CutBeforePositionToolStripMenuItem.PerformClick()
+                End Sub, "OK", "10")
+        App.Run(Sub()
+                    Assert.Equal(11.0, f.Chart1.Series(SeriesName(1)).Points(0).XValue)
+                    Assert.Equal(40, NPoints(1))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Split_makes_a_left_and_a_right_series()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub()
+                    Dim name = SeriesName(1)
+                    f.Split_Data.PerformClick()
+                    Dim dialog = EasyGraph2.My.MyProject.Forms.Split_Menu
+                    dialog.Xi.Text = "20"
+                    dialog.Button2.PerformClick()
+                    Assert.Equal(20, f.Chart1.Series(name & "_LEFT").Points.Count)
+                    Assert.Equal(30, f.Chart1.Series(name & "_RIGHT").Points.Count)
+                    Assert.False(f.Series_Exist(name))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Math_multiplies_the_series_by_a_constant()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub()
+                    f.Operations.PerformClick()
+                    Dim dialog = EasyGraph2.My.MyProject.Forms.Operations_Menu
+                    dialog.Opp.Text = "Multiplication"
+                    dialog.Constant.Text = "3"
+                    dialog.OkButton.PerformClick()
+                    Assert.Equal(300.0, Ys(f, SeriesName(1)).Max())
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Smooth_flattens_a_zigzag()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("zigzag.txt", Function(x) (x Mod 2) * 10))
+        App.Run(Sub()
+                    f.Smooth_btn.PerformClick()
+                    f.Bar_Level.Value = 3
+                    f.Apply_smooth.PerformClick()
+                    Dim inner = Ys(f, SeriesName(1)).Skip(5).Take(40)
+                    Assert.InRange(inner.Max() - inner.Min(), 0.0, 5.0)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Fit_finds_the_line_coefficients()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub()
+                    f.Fit_btn.PerformClick()
+                    f.TextBox8.Text = "1"
+                    f.TextBox9.Text = "50"
+                    f.ComboBox2.Text = "1"
+                    f.Fit_Compute.PerformClick()
+                    Assert.Contains("+  2 X ^  1", f.Fit_Result.Text)
+                    Assert.True(f.Series_Exist("Fit"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Integrate_gives_the_area_above_the_baseline()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    f.Integrate.PerformClick()
+                    f.Baseline_Select.Text = "Constant"
+                    f.TextBox7.Text = "0"
+                    f.TextBox5.Text = "10"
+                    f.TextBox6.Text = "40"
+                    f.B_Compute.PerformClick()
+                    Assert.InRange(Val(f.Int_Result.Text), 20900.0, 21100.0)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Baseline_correction_subtracts_the_line_through_the_points()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub()
+                    f.BaseLineCorrectionToolStripMenuItem.PerformClick()
+                    f.BSType.Text = "Straight Lines"
+                    x_pos = 10
+                    f.Add_BS.PerformClick()
+                    x_pos = 40
+                    f.Add_BS.PerformClick()
+                    f.AppBS.PerformClick()
+                    Assert.InRange(Ys(f, SeriesName(1)).Skip(10).Take(29).Select(Function(y) Math.Abs(y)).Max(), 0.0, 0.000001)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Onset_finds_where_the_slope_changes()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("knee.txt", Function(x) If(x < 25, 0, 3 * (x - 25))))
+        App.Run(Sub()
+                    f.Intercept_Button.PerformClick()
+                    f.Comp_Intercept.PerformClick()
+                    Dim onset = f.Results_Intercept.Text.Split({"ONSET: x ="}, StringSplitOptions.None)(1).Split({vbCr, vbLf}, StringSplitOptions.None)(0)
+                    Assert.InRange(Val(onset), 23.0, 27.0)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Peaks_marks_the_maxima()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("wave.txt", Function(x) 10 * Math.Sin(x * Math.PI / 20), 100))
+        App.Run(Sub()
+                    Dim name = SeriesName(1)
+                    f.ButtonMaxMin.PerformClick()
+                    Dim peaks = f.Chart1.Series("MAX-MIN " & name).Points.Select(Function(p) p.XValue).ToArray()
+                    Assert.Contains(10.0, peaks)
+                    Assert.Contains(90.0, peaks)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Saved_project_loads_back_and_exports_as_CSV()
+        Dim f = App.Form()
+        Dim project = IO.Path.Combine(IO.Path.GetTempPath(), "project.egf")
+        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "project.csv")
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Open(f.AddToolStripMenuItem, Square)
+        App.Run(Sub()
+                    Save_Load_Project.Save_Project(project)
+                    f.CloseToolStripMenuItem1.PerformClick()
+                    Save_Load_Project.Load_Project(project, True, EventArgs.Empty)
+                    Assert.Equal(2, CountSeries)
+                    Assert.Equal(2500.0, Ys(f, SeriesName(2)).Max())
+                    Assert.True(f.Chart1.Visible)
+                    Save_Load_Project.Export_Data(csv)
+                End Sub)
+        Dim rows = IO.File.ReadAllLines(csv)
+        Assert.Equal("sep=;", rows(0))
+        Assert.Equal("50;100;;50;2500;;", rows(52))
+    End Sub
+End Class
