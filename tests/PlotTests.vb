@@ -53,7 +53,24 @@ Public Class PlotTests
     End Sub
 
     <Fact>
-    Public Sub Limits_legend_and_release_notes_dialogs_open()
+    Public Sub Click_on_a_point_selects_its_series()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("line.txt", Function(x) 2 * x))
+        App.Open(f.AddToolStripMenuItem, Square)
+        App.Run(Sub()
+                    Dim pixel = Function(axis As DataVisualization.Charting.Axis, value As Double)
+                                    Dim v0 = axis.PixelPositionToValue(0), v1 = axis.PixelPositionToValue(1000)
+                                    Return CInt((value - v0) / (v1 - v0) * 1000)
+                                End Function
+                    Dim click = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Dim area = f.Chart1.ChartAreas(0)
+                    click.Invoke(f.Chart1, {New MouseEventArgs(MouseButtons.Left, 1, pixel(area.AxisX, 25), pixel(area.AxisY, 50), 0)})
+                    Assert.Equal(SeriesName(1), f.Series_list.Text)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Limits_legend_release_notes_and_about_dialogs_open()
         Dim f = App.Form()
         App.Open(f.OpenToolStripMenuItem, Square)
         App.Run(Sub()
@@ -72,6 +89,12 @@ Public Class PlotTests
                     f.ReleaseNotesToolStripMenuItem.PerformClick()
                     Assert.Contains("2.1.24", forms.Release_Notes.RichTextBox1.Text)
                     forms.Release_Notes.Close()
+
+                    f.AboutToolStripMenuItem1.PerformClick()
+                    Assert.Equal("Version 2.1.24.0", forms.AboutForm.Version.Text)
+                    Assert.False(f.Enabled)
+                    forms.AboutForm.OK.PerformClick()
+                    Assert.True(f.Enabled)
                 End Sub)
     End Sub
 End Class
