@@ -71,7 +71,7 @@ out:
                 End If
             Next j
             .RichTextBox1.Text &= vbNewLine
-            If Val(.ComboBox3.Text) = 1 Then .RichTextBox1.Text &= "  R^2 = " & val2str(Res) & vbNewLine
+            If Val(.ComboBox2.Text) = 1 Then .RichTextBox1.Text &= "  R^2 = " & val2str(Res) & vbNewLine
             .RichTextBox1.Text &= vbNewLine
         End With
 
@@ -87,7 +87,7 @@ out:
                 End If
             Next j
             .Fit_Result.Text &= vbNewLine
-            If Val(.ComboBox3.Text) = 1 Then .Fit_Result.Text &= "R^2 = " & val2str(Res) & vbNewLine
+            If Val(.ComboBox2.Text) = 1 Then .Fit_Result.Text &= "R^2 = " & val2str(Res) & vbNewLine
         End With
 
     End Sub

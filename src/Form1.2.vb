@@ -249,6 +249,7 @@ Partial Public Class Form1
         ' position is then recorded once per drag, not per mouse event.
         If Move_Series = True Then
             Move_Series = False
+            Check_Limits()
             Series_Size()
             RecordNewTempFile()
         End If

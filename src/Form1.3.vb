@@ -501,12 +501,12 @@ Partial Public Class Form1
             .ShowDialog()
             ' strFileName is form-level. Save_Cont reuses it, and Save_Cont is enabled only after
             ' a save-as.
+            If .FileName = "" Then Exit Sub
             strFileName = .FileName
 
         End With
 
         If strResults = vbNo Then Exit Sub
-        If strFileName = "" Then Exit Sub
 
         Save_Project(strFileName)
         Me.Text = "EasyGraph 2.0 - " & strFileName
@@ -523,11 +523,11 @@ Partial Public Class Form1
             .Title = "Load Project"
             .Filter = "EGF|*.egf"
             strResults = .ShowDialog()
+            ' DialogResult.Cancel and vbCancel both equal 2.
+            If strResults = vbCancel Then Exit Sub
             strFileName = .FileName
         End With
 
-        ' DialogResult.Cancel and vbCancel both equal 2.
-        If strResults = vbCancel Then Exit Sub
         Load_Project(strFileName, True, e) 'load project
 
         Me.Text = "EasyGraph 2.0 - " & strFileName 'change title's form

@@ -1214,6 +1214,7 @@ Partial Public Class Form1
         Me.ComboSize.Location = New System.Drawing.Point(90, 36)
         Me.ComboSize.Name = "ComboSize"
         Me.ComboSize.Size = New System.Drawing.Size(60, 21)
+        Me.ComboSize.Text = "8"
         '
         'Label1
         '

@@ -505,7 +505,7 @@ L0:
 		Dim st As String
 		' st is the text after the first "-" in the series' string form, trimmed, and must match
 		' an entry in SeriesName and Series_list. For example, "Series-Sum 1" gives "Sum 1".
-		Dim SeriesNum As String() = Split(Convert.ToString(serie), "-")
+		Dim SeriesNum As String() = Split(Convert.ToString(serie), "-", 2)
 		st = Trim(SeriesNum(1))
 		If Series_list.Items.Count = 1 Then
 			Call Form_Off()

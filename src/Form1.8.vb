@@ -62,6 +62,7 @@ Partial Public Class Form1
 
     Private Sub CloseToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseToolStripMenuItem1.Click
         Call Form_Off()
+        Index_temp = 0
     End Sub
 
     Private Sub Close_series_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Close_series.Click

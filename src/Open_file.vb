@@ -120,14 +120,14 @@ Public Class Open_file
             End If
         End If
 
-        ' Filebox holds all chosen paths joined by " ; ". Only the first is previewed, and
+        ' Filebox holds all chosen paths joined by ";". Only the first is previewed, and
         ' Done_Click loads each of them with the same settings.
         For iii = 0 To UBound(Filename)
             If iii = 0 Then
                 Filebox.Text = Filename(iii)
             Else
 
-                Filebox.Text = Filebox.Text + " ; " + Filename(iii)
+                Filebox.Text = Filebox.Text + ";" + Filename(iii)
             End If
         Next
         Filebox.Refresh()
@@ -1184,14 +1184,14 @@ Public Class Open_file
         Key = ""
         Try
             ic = UBound(strFileName)
-            ' Several paths are joined with " ; ", the same form Button1_Click writes to Filebox
+            ' Several paths are joined with ";", the same form Button1_Click writes to Filebox
             ' and later code splits on ";".
             For iii = 0 To ic
                 If iii = 0 Then
                     Key = strFileName(0)
                 Else
                     If Trim(strFileName(iii)) <> "" And Trim(strFileName(iii)) <> " " Then
-                        Key = Key + " ; " + strFileName(iii)
+                        Key = Key + ";" + strFileName(iii)
                     End If
                 End If
             Next

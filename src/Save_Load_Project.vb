@@ -261,9 +261,9 @@ Module Save_Load_Project
 
         myBW.Close()
         fs_in.Close()
-        ' Only when temp is True do the title and the temporary-file record change.
+        ' Only when temp is True do the title, the project's file name and the temporary-file record change.
         If temp Then Form1.Text = "EasyGraph 2.0 - " & file
-        strFileName = file
+        If temp Then strFileName = file
         Call Check_Limits()
         Form1.Chart1.ChartAreas(0).CursorX.IsUserSelectionEnabled = True
         Form1.Chart1.ChartAreas(0).CursorY.IsUserSelectionEnabled = True

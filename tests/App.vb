@@ -94,6 +94,17 @@ Public Class App
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The pixel of value on axis, as the chart's own conversion gives it.</summary>
+    Public Shared Function Pixel(axis As DataVisualization.Charting.Axis, value As Double) As Integer
+        Dim v0 = axis.PixelPositionToValue(0), v1 = axis.PixelPositionToValue(1000)
+        Return CInt((value - v0) / (v1 - v0) * 1000)
+    End Function
+
+    ''' <summary>Raises a mouse event, such as "OnMouseDown", on control at x, y.</summary>
+    Public Shared Sub Mouse(name As String, control As Control, x As Integer, y As Integer, Optional button As MouseButtons = MouseButtons.Left)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {New MouseEventArgs(button, 1, x, y, 0)})
+    End Sub
+
     ''' <summary>A data file of two space-separated columns, y = f(x) for x = 1 to points.</summary>
     Public Shared Function DataFile(name As String, f As Func(Of Double, Double), Optional points As Integer = 50) As String
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), name)

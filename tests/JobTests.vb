@@ -12,10 +12,20 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub Normalize_maps_the_series_onto_0_to_1()
+    Public Sub Normalize_maps_the_series_onto_0_to_1_after_a_Move_X_drag()
         Dim f = App.Form()
         App.Open(f.OpenToolStripMenuItem, Line)
-        App.Run(Sub() f.Normalizar.PerformClick(), "Yes")
+        App.Run(Sub()
+                    Dim area = f.Chart1.ChartAreas(0)
+                    Dim y = App.Pixel(area.AxisY, 50)
+                    f.Move_LR.Checked = True
+                    App.Mouse("OnMouseDown", f.Chart1, App.Pixel(area.AxisX, 25), y)
+                    App.Mouse("OnMouseMove", f.Chart1, App.Pixel(area.AxisX, 30), y)
+                    App.Mouse("OnMouseUp", f.Chart1, App.Pixel(area.AxisX, 30), y)
+                    f.Move_LR.Checked = False
+                    Assert.InRange(f.Chart1.Series(SeriesName(1)).Points(0).XValue, 5.0, 7.0)
+                    f.Normalizar.PerformClick()
+                End Sub, "Yes")
         App.Run(Sub()
                     Assert.Equal(0.0, Ys(f, SeriesName(1)).Min())
                     Assert.Equal(1.0, Ys(f, SeriesName(1)).Max())
@@ -91,6 +101,7 @@ Public Class JobTests
                     f.ComboBox2.Text = "1"
                     f.Fit_Compute.PerformClick()
                     Assert.Contains("+  2 X ^  1", f.Fit_Result.Text)
+                    Assert.Contains("R^2 =", f.Fit_Result.Text)
                     Assert.True(f.Series_Exist("Fit"))
                 End Sub)
     End Sub
@@ -148,6 +159,8 @@ Public Class JobTests
                     Dim peaks = f.Chart1.Series("MAX-MIN " & name).Points.Select(Function(p) p.XValue).ToArray()
                     Assert.Contains(10.0, peaks)
                     Assert.Contains(90.0, peaks)
+                    f.Clean_Plot.PerformClick()
+                    Assert.Equal(New Object() {name}, f.Series_list.Items.Cast(Of Object).ToArray())
                 End Sub)
     End Sub
 
@@ -166,6 +179,14 @@ Public Class JobTests
                     Assert.Equal(2500.0, Ys(f, SeriesName(2)).Max())
                     Assert.True(f.Chart1.Visible)
                     Save_Load_Project.Export_Data(csv)
+                End Sub)
+        ' After File > Close the undo chain restarts, and an undo keeps the project's own name.
+        App.Open(f.AddToolStripMenuItem, Line)
+        App.Run(Sub()
+                    Assert.True(f.Undo.Enabled)
+                    f.Undo.PerformClick()
+                    Assert.Equal(2, CountSeries)
+                    Assert.Equal(project, strFileName)
                 End Sub)
         Dim rows = IO.File.ReadAllLines(csv)
         Assert.Equal("sep=;", rows(0))

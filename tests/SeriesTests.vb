@@ -33,6 +33,13 @@ Public Class SeriesTests
     End Sub
 
     <Fact>
+    Public Sub Open_takes_several_files_at_once()
+        Dim f = App.Form()
+        App.Open(f.OpenToolStripMenuItem, Line, Square)
+        App.Run(Sub() Assert.Equal(2, CountSeries))
+    End Sub
+
+    <Fact>
     Public Sub Add_puts_a_second_series_beside_the_first()
         Dim f = App.Form()
         App.Open(f.OpenToolStripMenuItem, Line)
