@@ -430,7 +430,7 @@ L0:
 		End If
 
 		'Find MAX-MIN
-		For j = 1 To CountSeries
+		For j = CountSeries To 1 Step -1
 			li_names = Split(SeriesName(j))
 			' Split with no delimiter splits on spaces, so any series whose first word is MAX-MIN
 			' is removed.

@@ -153,14 +153,22 @@ Public Class JobTests
     Public Sub Peaks_marks_the_maxima()
         Dim f = App.Form()
         App.Open(f.OpenToolStripMenuItem, App.DataFile("wave.txt", Function(x) 10 * Math.Sin(x * Math.PI / 20), 100))
+        Dim name As String = Nothing
         App.Run(Sub()
-                    Dim name = SeriesName(1)
+                    name = SeriesName(1)
                     f.ButtonMaxMin.PerformClick()
                     Dim peaks = f.Chart1.Series("MAX-MIN " & name).Points.Select(Function(p) p.XValue).ToArray()
                     Assert.Contains(10.0, peaks)
                     Assert.Contains(90.0, peaks)
+                End Sub)
+        ' Peaks on a second series, then Clean removes both MAX-MIN series.
+        App.Open(f.AddToolStripMenuItem, App.DataFile("wave2.txt", Function(x) 5 * Math.Sin(x * Math.PI / 20), 100))
+        App.Run(Sub()
+                    Dim second = SeriesName(CountSeries)
+                    f.ButtonMaxMin.PerformClick()
                     f.Clean_Plot.PerformClick()
-                    Assert.Equal(New Object() {name}, f.Series_list.Items.Cast(Of Object).ToArray())
+                    Assert.Equal(New Object() {name, second}, f.Series_list.Items.Cast(Of Object).ToArray())
+                    Assert.Equal(2, f.Chart1.Series.Count)
                 End Sub)
     End Sub
 
