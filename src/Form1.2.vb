@@ -125,18 +125,20 @@ Partial Public Class Form1
                         Chart1.Series(Move_Name).Points(ii).YValues(0) = Chart1.Series(Move_Name).Points(ii).YValues(0)
                     End If
                     If ii = 0 Then
-                        maxXL = (Chart1.Series(Move_Name).Points(ii).XValue) + dx
-                        minXL = (Chart1.Series(Move_Name).Points(ii).XValue) + dx
+                        maxXL = (Chart1.Series(Move_Name).Points(ii).XValue)
+                        minXL = (Chart1.Series(Move_Name).Points(ii).XValue)
                     Else
-                        If minXL > (Chart1.Series(Move_Name).Points(ii).XValue) + dx Then
-                            minXL = (Chart1.Series(Move_Name).Points(ii).XValue) + dx
+                        If minXL > (Chart1.Series(Move_Name).Points(ii).XValue) Then
+                            minXL = (Chart1.Series(Move_Name).Points(ii).XValue)
                         Else
-                            If maxXL < (Chart1.Series(Move_Name).Points(ii).XValue) + dx Then
-                                maxXL = (Chart1.Series(Move_Name).Points(ii).XValue) + dx
+                            If maxXL < (Chart1.Series(Move_Name).Points(ii).XValue) Then
+                                maxXL = (Chart1.Series(Move_Name).Points(ii).XValue)
                             End If
                         End If
                     End If
                 Next
+                MaxX(idx) = maxXL
+                MinX(idx) = minXL
                 x_move = Val(xPixelPos)
                 ' Turning the timer off and on restarts its interval, so it only elapses after the
                 ' drag pauses for a full interval.
@@ -152,27 +154,25 @@ Partial Public Class Form1
                     Chart1.Series(Move_Name).Points(ii).YValues(0) = Chart1.Series(Move_Name).Points(ii).YValues(0) + dy
 
                     If ii = 0 Then
-                        maxYL = (Chart1.Series(Move_Name).Points(ii).YValues(0)) + dy
-                        minYL = (Chart1.Series(Move_Name).Points(ii).YValues(0)) + dy
+                        maxYL = (Chart1.Series(Move_Name).Points(ii).YValues(0))
+                        minYL = (Chart1.Series(Move_Name).Points(ii).YValues(0))
                     Else
-                        If minYL > (Chart1.Series(Move_Name).Points(ii).YValues(0)) + dy Then
-                            minYL = (Chart1.Series(Move_Name).Points(ii).YValues(0)) + dy
+                        If minYL > (Chart1.Series(Move_Name).Points(ii).YValues(0)) Then
+                            minYL = (Chart1.Series(Move_Name).Points(ii).YValues(0))
                         Else
-                            If maxYL < (Chart1.Series(Move_Name).Points(ii).YValues(0)) + dy Then
-                                maxYL = (Chart1.Series(Move_Name).Points(ii).YValues(0)) + dy
+                            If maxYL < (Chart1.Series(Move_Name).Points(ii).YValues(0)) Then
+                                maxYL = (Chart1.Series(Move_Name).Points(ii).YValues(0))
                             End If
                         End If
                     End If
                 Next
+                MaxY(idx) = maxYL
+                MinY(idx) = minYL
                 y_move = Val(yPixelPos)
                 TimerUndo.Enabled = False
                 TimerUndo.Enabled = True
             End If
             '**************** Update Limits
-            MaxY(idx) = maxYL
-            MinY(idx) = minYL
-            MaxX(idx) = maxXL
-            MinX(idx) = minXL
             ntotal = 0
             For ii = 1 To CountSeries
                 ntotal = ntotal + NPoints(ii)
@@ -221,7 +221,7 @@ Partial Public Class Form1
             Dim hitTest = Me.Chart1.HitTest(e.X, e.Y)
 
             PointIndex = hitTest.PointIndex
-            If PointIndex <= 0 Then
+            If PointIndex < 0 Then
                 Exit Sub
             End If
             SerieName = hitTest.Series.Name
@@ -482,8 +482,8 @@ Partial Public Class Form1
 
             'Inscrivez l’association de l’extension à EasyGraph.exe
             key = My.Computer.Registry.ClassesRoot.CreateSubKey("egf\shell\open\command")
-            ' Quoting %1 keeps a path that contains spaces as a single command-line argument.
-            key.SetValue("", Application.ExecutablePath + " " + Chr(34) + "%1" + Chr(34) + " ", Microsoft.Win32.RegistryValueKind.String)
+            ' Quoting the program path and %1 keeps a path that contains spaces as one argument.
+            key.SetValue("", Chr(34) + Application.ExecutablePath + Chr(34) + " " + Chr(34) + "%1" + Chr(34) + " ", Microsoft.Win32.RegistryValueKind.String)
 
             'Inscrivez le chemin et le nom de l’icone associé à l’extension du nom de fichier
             key = My.Computer.Registry.ClassesRoot.CreateSubKey("egf\DefaultIcon")
@@ -496,7 +496,7 @@ Partial Public Class Form1
 
             'Inscrivez l’association de l’extension à EasyGraph.exe
             key = My.Computer.Registry.ClassesRoot.CreateSubKey("EGF\shell\open\command")
-            key.SetValue("", Application.ExecutablePath + " " + Chr(34) + "%1" + Chr(34) + " ", Microsoft.Win32.RegistryValueKind.String)
+            key.SetValue("", Chr(34) + Application.ExecutablePath + Chr(34) + " " + Chr(34) + "%1" + Chr(34) + " ", Microsoft.Win32.RegistryValueKind.String)
 
             'Inscrivez le chemin et le nom de l’icone associé à l’extension du nom de fichier
             key = My.Computer.Registry.ClassesRoot.CreateSubKey("EGF\DefaultIcon")
@@ -551,8 +551,9 @@ Partial Public Class Form1
         b = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(ComboGrid.Items(e.Index)))
 
         'Draw the rectangle with the color
-        e.Graphics.DrawRectangle(New Pen(Brushes.Black), (e.Bounds.Left + 2), (e.Bounds.Top + 2), 30, (e.Bounds.Height - 5))
+        e.Graphics.DrawRectangle(Pens.Black, (e.Bounds.Left + 2), (e.Bounds.Top + 2), 30, (e.Bounds.Height - 5))
         e.Graphics.FillRectangle(b, (e.Bounds.Left + 3), (e.Bounds.Top + 3), 29, (e.Bounds.Height - 6))
+        b.Dispose()
 
         'Draw the string
         e.Graphics.DrawString(ComboGrid.Items(e.Index), ComboGrid.Font, Brushes.Black, 35, e.Bounds.Top + 2)
@@ -573,8 +574,9 @@ Partial Public Class Form1
         b = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(ComboBackgroud.Items(e.Index)))
 
         'Draw the rectangle with the color
-        e.Graphics.DrawRectangle(New Pen(Brushes.Black), (e.Bounds.Left + 2), (e.Bounds.Top + 2), 30, (e.Bounds.Height - 5))
+        e.Graphics.DrawRectangle(Pens.Black, (e.Bounds.Left + 2), (e.Bounds.Top + 2), 30, (e.Bounds.Height - 5))
         e.Graphics.FillRectangle(b, (e.Bounds.Left + 3), (e.Bounds.Top + 3), 29, (e.Bounds.Height - 6))
+        b.Dispose()
 
         'Draw the string
         e.Graphics.DrawString(ComboBackgroud.Items(e.Index), ComboBackgroud.Font, Brushes.Black, 35, e.Bounds.Top + 2)

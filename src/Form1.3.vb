@@ -271,6 +271,7 @@ Partial Public Class Form1
         ' leaves the series unchanged.
         If Chart1.ChartAreas(0).AxisY.IsLogarithmic = True Then MsgBox("Impossible to comply while Y scale is logarithmic.", MsgBoxStyle.Critical) : Exit Sub
         If Chart1.ChartAreas(0).AxisX.IsLogarithmic = True Then MsgBox("Impossible to comply while X scale is logarithmic.", MsgBoxStyle.Critical) : Exit Sub
+        If MaxY(SerieLines) = MinY(SerieLines) Then MsgBox("Impossible to comply while all Y values are equal.", MsgBoxStyle.Critical) : Exit Sub
         ' VB array bounds are inclusive, so these arrays hold Count + 1 slots.
         Dim x(Chart1.Series(series).Points.Count) As Double
         Dim y(Chart1.Series(series).Points.Count) As Double
@@ -390,8 +391,8 @@ Partial Public Class Form1
 
     Private Sub CheckUpdateToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CheckUpdateToolStripMenuItem.Click
         CheckForUpdates(True)
-        ' Estado is set only after a successful download and compare. After a connection error it
-        ' keeps its previous value.
+        ' Estado is set True only after a successful download and compare, and False after a
+        ' connection error.
         If Estado Then
             MsgBox("The program is up to date.", MsgBoxStyle.Information)
         End If
@@ -436,6 +437,7 @@ Partial Public Class Form1
         End If
         Exit Sub
 10:
+        Estado = False
         ' When show_error is False, connection failures pass silently.
         If show_error = True Then
             MsgBox("Error connecting server to check for updates!", MsgBoxStyle.Critical)

@@ -2281,7 +2281,7 @@ Partial Public Class Form1
         Sfile.DefaultExt = "*.rtf"
         Sfile.Filter = "RTF Files|*.rtf"
         If Sfile.ShowDialog = DialogResult.OK And Sfile.FileName.Length > 0 Then
-            Me.RichTextBox1.SaveFile(Sfile.FileName, RichTextBoxStreamType.PlainText)
+            Me.RichTextBox1.SaveFile(Sfile.FileName, RichTextBoxStreamType.RichText)
         End If
 
     End Sub
@@ -2623,7 +2623,7 @@ Definir:
 
     Private Sub Series_list_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Series_list.SelectedIndexChanged
         Dim Erros As Boolean
-        Series_list.Text = Series_list.SelectedText
+        Series_list.Text = Series_list.SelectedItem
         ' Changing the selected series reapplies the highlight widths.
         Series_Size(Erros)
     End Sub
@@ -2661,9 +2661,9 @@ Definir:
     Private Sub Move_LR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Move_LR.Click
 
         ' Panning runs on a linear X axis, so log scale is switched off and the scale combo entry
-        ' is relabelled to match.
+        ' is set to match.
         Chart1.ChartAreas(0).AxisX.IsLogarithmic = False
-        ComboXscale.Items(ComboXscale.SelectedIndex) = "Linear"
+        ComboXscale.Text = "Linear"
 
         If Move_LR.Checked = True Then
             Move_LR.Checked = False
@@ -2705,9 +2705,9 @@ Definir:
     Private Sub MoveUD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MoveUD.Click
 
         ' Panning runs on a linear Y axis, so log scale is switched off and the scale combo entry
-        ' is relabelled to match.
+        ' is set to match.
         Chart1.ChartAreas(0).AxisY.IsLogarithmic = False
-        ComboYscale.Items(ComboYscale.SelectedIndex) = "Linear"
+        ComboYscale.Text = "Linear"
 
         If MoveUD.Checked = True Then
             MoveUD.Checked = False

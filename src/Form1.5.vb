@@ -63,7 +63,7 @@ Partial Public Class Form1
         Series_list.Refresh()
         nameserie = Series_list.Text
         Dim irescar As Integer = Serie_Nub(nameserie)
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         ' The colour is kept per series index in chtColor as well as set on the chart series.
         chtColor(irescar) = ColorDialog1.Color
         Chart1.Series(SeriesName(irescar)).Color = chtColor(irescar)
@@ -269,13 +269,13 @@ Partial Public Class Form1
                 For i = 1 To m_seriestotal
                     Chart1.Series(nameserie).Points.AddXY(x(i), y(i))
                 Next i
+                MaxY(irescar) = max_y
+                MinY(irescar) = min_y
+                MaxX(irescar) = max_x
+                MinX(irescar) = min_x
+                NPoints(irescar) = m_seriestotal
             End If
         Next
-        MaxY(irescar) = max_y
-        MinY(irescar) = min_y
-        MaxX(irescar) = max_x
-        MinX(irescar) = min_x
-        NPoints(irescar) = m_seriestotal
         ntotal = 0
         ' Global point count and X/Y bounds are rebuilt over all series, seeded from series 1.
         For res = 1 To CountSeries
@@ -347,7 +347,7 @@ Partial Public Class Form1
                     m_seriestotal = m_seriestotal + 1
                     x(m_seriestotal) = Chart1.Series(nameserie).Points(i).XValue
                     y(m_seriestotal) = Chart1.Series(nameserie).Points(i).YValues(0)
-                    If i = pos_cut Then
+                    If i = 0 Then
                         max_x = x(m_seriestotal)
                         min_x = x(m_seriestotal)
                         max_y = y(m_seriestotal)
@@ -377,13 +377,13 @@ Partial Public Class Form1
                 For i = 1 To m_seriestotal
                     Chart1.Series(nameserie).Points.AddXY(x(i), y(i))
                 Next i
+                MaxY(irescar) = max_y
+                MinY(irescar) = min_y
+                MaxX(irescar) = max_x
+                MinX(irescar) = min_x
+                NPoints(irescar) = m_seriestotal
             End If
         Next
-        MaxY(irescar) = max_y
-        MinY(irescar) = min_y
-        MaxX(irescar) = max_x
-        MinX(irescar) = min_x
-        NPoints(irescar) = m_seriestotal
         ntotal = 0
         For res = 1 To CountSeries
             ntotal = ntotal + NPoints(res)
@@ -533,10 +533,8 @@ Partial Public Class Form1
                     summation = summation + Chart1.Series(series).Points(Int(avg)).YValues(0) * weights(i_ave)
                     i_ave = i_ave + 1
                 Else
-                    ' Indices before the start reuse the first point's Y. Only the first 8 centres
-                    ' can reach a negative index, since the widest window reaches back less than 5
-                    ' points.
-                    If averages < 8 Then
+                    ' Indices before the start reuse the first point's Y.
+                    If avg < 0 Then
                         summation = summation + Chart1.Series(series).Points(Int(0)).YValues(0) * weights(i_ave)
                         i_ave = i_ave + 1
                     End If
@@ -607,7 +605,7 @@ Partial Public Class Form1
         If extens.Length > 1 Then
             ' Projects load directly and return early; the Open_file dialog is only used for data
             ' files. Only the casings egf and EGF are recognised.
-            If extens(1) = "egf" Or extens(1) = "EGF" Then
+            If extens(UBound(extens)) = "egf" Or extens(UBound(extens)) = "EGF" Then
                 Save_Load_Project.Load_Project(FileToOpen, True, e)
                 Open_file.Focus_OFF()
                 Me.Text = "EasyGraph 2.0 - " & FileToOpen
@@ -623,7 +621,7 @@ Partial Public Class Form1
                     Exit Sub
                 End If
 
-            ElseIf extens(1) = "CBC" Or extens(1) = "cbc" Then
+            ElseIf extens(UBound(extens)) = "CBC" Or extens(UBound(extens)) = "cbc" Then
                 ' The CBC flag is only set here. Reading still goes through the Open_file dialog
                 ' below.
                 IsCBC = True

@@ -274,7 +274,8 @@ L0:
 			End If
 		End If
 		IPoint = DataPosition(Series_list.Text, Val(x_pos))
-		' IPoint is clamped to at least 1 so that IPoint - 1 is a valid index.
+		' IPoint is clamped to 1 .. Count - 2 so that IPoint - 1 and IPoint + 1 are valid indices.
+		If IPoint > Chart1.Series(Series_list.Text).Points.Count - 2 Then IPoint = Chart1.Series(Series_list.Text).Points.Count - 2
 		If IPoint < 1 Then IPoint = 1
 		' The Y value is the mean of three neighbouring points, for example 2, 4 and 6 give 4.
 		md = Chart1.Series(Series_list.Text).Points(IPoint - 1).YValues(0) 'first point

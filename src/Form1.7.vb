@@ -99,9 +99,9 @@ Partial Public Class Form1
                                 YG(VARN) = Chart1.Series(SerieN).Points(X).YValues(0)
                                 Xg(VARN) = Chart1.Series(SerieN).Points(X).XValue
 
-                                If VARN = 1 Then
-                                    XT = Xg(1)
-                                    YT = YG(1)
+                                If VARN = 0 Then
+                                    XT = Xg(0)
+                                    YT = YG(0)
                                 Else
                                     If YT < YG(VARN) Then
                                         XT = Xg(VARN)
@@ -204,9 +204,9 @@ Partial Public Class Form1
                                 YG(VARN) = Chart1.Series(SerieN).Points(X).YValues(0)
                                 Xg(VARN) = Chart1.Series(SerieN).Points(X).XValue
 
-                                If VARN = 1 Then
-                                    XT = Xg(1)
-                                    YT = YG(1)
+                                If VARN = 0 Then
+                                    XT = Xg(0)
+                                    YT = YG(0)
                                 Else
                                     If YT > YG(VARN) Then
                                         XT = Xg(VARN)

@@ -30,6 +30,10 @@ Public Class JobTests
                     Assert.Equal(0.0, Ys(f, SeriesName(1)).Min())
                     Assert.Equal(1.0, Ys(f, SeriesName(1)).Max())
                 End Sub)
+        ' A flat series has no range to map, and is left as it is.
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("flat.txt", Function(x) 7))
+        App.Run(Sub() f.Normalizar.PerformClick(), "Yes")
+        App.Run(Sub() Assert.Equal(7.0, Ys(f, SeriesName(1)).Max()))
     End Sub
 
     <Fact>
@@ -88,6 +92,19 @@ Public Class JobTests
                     Dim inner = Ys(f, SeriesName(1)).Skip(5).Take(40)
                     Assert.InRange(inner.Max() - inner.Min(), 0.0, 5.0)
                 End Sub)
+        ' A series, cut to five points, shorter than the window's reach past its end.
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Run(Sub()
+                    PosX = -100
+                    PosY = -100
+                    f.CutAfterPositionToolStripMenuItem.PerformClick()
+                End Sub, "OK", "5")
+        App.Run(Sub()
+                    f.Smooth_btn.PerformClick()
+                    f.Bar_Level.Value = 3
+                    f.Apply_smooth.PerformClick()
+                    Assert.Equal(5, f.Chart1.Series(SeriesName(1)).Points.Count)
+                End Sub)
     End Sub
 
     <Fact>
@@ -132,6 +149,9 @@ Public Class JobTests
                     f.Add_BS.PerformClick()
                     x_pos = 40
                     f.Add_BS.PerformClick()
+                    x_pos = 50
+                    f.Add_BS.PerformClick()
+                    Assert.Equal(3, f.ListBox1.Items.Count)
                     f.AppBS.PerformClick()
                     Assert.InRange(Ys(f, SeriesName(1)).Skip(10).Take(29).Select(Function(y) Math.Abs(y)).Max(), 0.0, 0.000001)
                 End Sub)
@@ -170,12 +190,28 @@ Public Class JobTests
                     Assert.Equal(New Object() {name, second}, f.Series_list.Items.Cast(Of Object).ToArray())
                     Assert.Equal(2, f.Chart1.Series.Count)
                 End Sub)
+        ' On a slope the window's highest (lowest) point is its first: the bump (dip) is the peak.
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("bump.txt", Function(x) 100 - 2 * x + If(x = 30, 5, 0), 100))
+        App.Run(Sub()
+                    f.ButtonMaxMin.PerformClick()
+                    Assert.Equal({30.0}, f.Chart1.Series("MAX-MIN " & SeriesName(1)).Points.Select(Function(p) p.XValue).ToArray())
+                End Sub)
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("dip.txt", Function(x) 2 * x - If(x = 30, 5, 0), 100))
+        App.Run(Sub()
+                    f.Find_Max.Checked = False
+                    f.Find_Min.Checked = True
+                    f.ButtonMaxMin.PerformClick()
+                    Dim minima = f.Chart1.Series("MAX-MIN " & SeriesName(1)).Points.Select(Function(p) p.XValue).ToArray()
+                    f.Find_Max.Checked = True
+                    f.Find_Min.Checked = False
+                    Assert.Equal({30.0}, minima)
+                End Sub)
     End Sub
 
     <Fact>
     Public Sub Saved_project_loads_back_and_exports_as_CSV()
         Dim f = App.Form()
-        Dim project = IO.Path.Combine(IO.Path.GetTempPath(), "project.egf")
+        Dim project = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "v2.1")).FullName, "project.egf")
         Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "project.csv")
         App.Open(f.OpenToolStripMenuItem, Line)
         App.Open(f.AddToolStripMenuItem, Square)
@@ -195,6 +231,13 @@ Public Class JobTests
                     f.Undo.PerformClick()
                     Assert.Equal(2, CountSeries)
                     Assert.Equal(project, strFileName)
+                End Sub)
+        ' A recent project in a folder whose name holds a dot opens as a project.
+        App.Run(Sub()
+                    f.CloseToolStripMenuItem1.PerformClick()
+                    f.Open_File_recent(Nothing, EventArgs.Empty, project)
+                    Assert.True(f.Enabled)
+                    Assert.Equal(2, CountSeries)
                 End Sub)
         Dim rows = IO.File.ReadAllLines(csv)
         Assert.Equal("sep=;", rows(0))

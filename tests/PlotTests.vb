@@ -24,6 +24,18 @@ Public Class PlotTests
                     Assert.True(f.Chart1.ChartAreas(0).AxisX.PixelPositionToValue(f.Chart1.Width \ 4) > 25)
                     Assert.True(left < 25)
                     f.CheckInvX.Checked = False
+
+                    ' Panning on and off sets a log scale back to Linear and keeps both choices.
+                    f.ComboXscale.Text = "Logarithmic"
+                    f.ComboYscale.Text = "Logarithmic"
+                    f.Move_LR.PerformClick()
+                    f.Move_LR.PerformClick()
+                    f.MoveUD.PerformClick()
+                    f.MoveUD.PerformClick()
+                    Assert.Equal({"Linear", "Linear"}, {f.ComboXscale.Text, f.ComboYscale.Text})
+                    Assert.Equal({"Linear", "Logarithmic"}, f.ComboXscale.Items.Cast(Of String))
+                    Assert.Equal({"Linear", "Logarithmic"}, f.ComboYscale.Items.Cast(Of String))
+                    Assert.False(f.Chart1.ChartAreas(0).AxisY.IsLogarithmic)
                 End Sub)
     End Sub
 
