@@ -110,9 +110,9 @@ out:
             xp = Init
             ' 200 steps across the range. For example, Init 0 and Fim 10 give a step of 0.05.
             ' Accumulated rounding decides whether the end point at Fim is drawn. When Fim is
-            ' below Init, the loop adds no points.
+            ' not above Init, the loop adds no points.
             resolucao = (Fim - Init) / 200
-            Do While xp <= Fim
+            Do While xp <= Fim And resolucao > 0
                 yp = 0
                 For i = 0 To Order
                     yp = yp + PolyNomialCoef(i) * xp ^ i

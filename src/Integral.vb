@@ -92,10 +92,11 @@ Module Integral
 
             k = 0
 
-            x = 0.0
+            x = Double.MinValue
 
-            ' The loop test runs before each read, so the first point with x at or past the limit
-            ' is still added to the sums. Reading also stops at the last point of the series.
+            ' x starts below any limit, so the first point is always read. The loop test runs
+            ' before each read, so the first point with x at or past the limit is still added to
+            ' the sums. Reading also stops at the last point of the series.
             Do Until x >= Val(Form1.TextBox2.Text)
                 If pos + k > Form1.Chart1.Series(serie).Points.Count - 1 Then
                     Exit Do
@@ -135,7 +136,7 @@ Module Integral
 
             k = 0
 
-            x = 0.0
+            x = Double.MinValue
 
             Do Until x >= Val(Form1.TextBox4.Text)
                 If pos + k > Form1.Chart1.Series(serie).Points.Count - 1 Then

@@ -363,12 +363,12 @@ Module Module2
         Dim i As Integer
         Dim XData(Form1.Chart1.Series(series).Points.Count) As Double
         Dim YData(Form1.Chart1.Series(series).Points.Count) As Double
-        ' The first guess assumes evenly spaced X from zero. For example, MinX 0, MaxX 100 and 200
+        ' The first guess assumes evenly spaced X from MinX. For example, MinX 0, MaxX 100 and 200
         ' points give a step of 0.5, so Value 30 starts the search at index 60. The scans below
         ' move from this guess to the real crossing.
-        DataPosition = Value / stepX
+        DataPosition = (Value - MinX(Nserie)) / stepX
 
-        If DataPosition > NPoints(Nserie) Then DataPosition = NPoints(Nserie) - 1
+        If DataPosition >= NPoints(Nserie) Then DataPosition = NPoints(Nserie) - 1
         If Value > MaxX(Nserie) Then
             DataPosition = NPoints(Nserie) - 1
             Exit Function
@@ -379,11 +379,12 @@ Module Module2
         End If
         If Form1.Chart1.Series(series).Points(DataPosition).XValue > Value Then
             ' Walks down to the first point left of Value, then picks the closest of that point
-            ' and its two neighbours. On a tie with the right neighbour, the right one wins.
+            ' and its two neighbours. On a tie with the right neighbour, the right one wins; a
+            ' missing neighbour never wins.
             For i = DataPosition To 0 Step -1
                 If Form1.Chart1.Series(series).Points(i).XValue < Value Then
                     difX1 = Math.Abs(Form1.Chart1.Series(series).Points(i).XValue - Value)
-                    difX2 = Math.Abs(Form1.Chart1.Series(series).Points(i - 1).XValue - Value)
+                    difX2 = If(i > 0, Math.Abs(Form1.Chart1.Series(series).Points(i - 1).XValue - Value), Double.MaxValue)
                     difX3 = Math.Abs(Form1.Chart1.Series(series).Points(i + 1).XValue - Value)
                     If difX1 < difX2 Then
                         If difX1 < difX3 Then
@@ -408,7 +409,7 @@ Module Module2
                 If Form1.Chart1.Series(series).Points(i).XValue > Value Then
                     difX1 = Math.Abs(Form1.Chart1.Series(series).Points(i).XValue - Value)
                     difX2 = Math.Abs(Form1.Chart1.Series(series).Points(i - 1).XValue - Value)
-                    difX3 = Math.Abs(Form1.Chart1.Series(series).Points(i + 1).XValue - Value)
+                    difX3 = If(i < Form1.Chart1.Series(series).Points.Count - 1, Math.Abs(Form1.Chart1.Series(series).Points(i + 1).XValue - Value), Double.MaxValue)
                     If difX1 < difX2 Then
                         If difX1 < difX3 Then
                             DataPosition = i
@@ -445,11 +446,11 @@ Module Module2
                     .Chart1.Series(Titulo).Color = Drawing.Color.Black
                     .Chart1.Series(Titulo).ChartType = DataVisualization.Charting.SeriesChartType.FastLine
                     .Chart1.Series(Titulo).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
-                    ' The line is drawn in 200 steps, so xf must be greater than xi for the loop
-                    ' to move forward.
+                    ' The line is drawn in 200 steps, so the loop runs only when xf is greater
+                    ' than xi.
                     passo = (xf - xi) / 200
                     I = xi
-                    While I <= xf
+                    While I <= xf And passo > 0
                         Yi = declive * I + intercept
                         .Chart1.Series(Titulo).Points.AddXY(I, Yi)
                         I = I + passo
@@ -472,7 +473,7 @@ Module Module2
                     passo = (xf - xi) / 200
                     I = xi
                     Dim Fx As Double
-                    Do While I <= xf
+                    Do While I <= xf And passo > 0
                         Fx = 0
                         For J = 0 To Order
                             Fx = Fx + PolyNomialCoef(J) * I ^ J

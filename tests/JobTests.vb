@@ -118,6 +118,31 @@ Public Class JobTests
                     f.TextBox6.Text = "40"
                     f.B_Compute.PerformClick()
                     Assert.InRange(Val(f.Int_Result.Text), 20900.0, 21100.0)
+                    ' Limits at the last x give no area; from 1.5 the sum starts at x = 2.
+                    f.TextBox6.Text = "50"
+                    f.TextBox5.Text = "50"
+                    f.B_Compute.PerformClick()
+                    Assert.Equal(0.0, Val(f.Int_Result.Text))
+                    f.TextBox5.Text = "1.5"
+                    f.TextBox6.Text = "10"
+                    f.B_Compute.PerformClick()
+                    Assert.InRange(Val(f.Int_Result.Text), 331.9, 332.1)
+                End Sub)
+        ' A bump over negative x, its baseline fitted on two segments.
+        Dim bump = IO.Path.Combine(IO.Path.GetTempPath(), "bump.txt")
+        IO.File.WriteAllLines(bump, Enumerable.Range(-50, 50).Select(Function(x) x & " " & Math.Max(0, 100 - (x + 25) ^ 2)))
+        App.Open(f.OpenToolStripMenuItem, bump)
+        App.Run(Sub()
+                    f.Integrate.PerformClick()
+                    f.Baseline_Select.Text = "Two Points in Segments"
+                    f.TextBox1.Text = "-45"
+                    f.TextBox2.Text = "-40"
+                    f.TextBox3.Text = "-15"
+                    f.TextBox4.Text = "-10"
+                    f.TextBox5.Text = "-40"
+                    f.TextBox6.Text = "-15"
+                    f.B_Compute.PerformClick()
+                    Assert.InRange(Val(f.Int_Result.Text), 1329.9, 1330.1)
                 End Sub)
     End Sub
 
