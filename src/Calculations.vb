@@ -39,7 +39,9 @@ out:
             End If
         Next j
 
-        Order = Ordem
+        ' LeastSquareFit gives at most numpontos - 1 as the order; the same cap keeps Plot_Fit and
+        ' the report within the coefficients it returns.
+        Order = Math.Min(Ordem, numpontos - 1)
         resuduo_ab = Origem
         PolyNomialCoef = LeastSquareFit(RawData, Order, resuduo_ab, 0, 0, 1)
 
@@ -202,9 +204,11 @@ out:
         For i = 0 To Y.Length - 1
             If Y(i) < thresold Then
                 If numavpos > sensebiliti And Y(i) > YAVA(19) And i <> 0 Then
+                    ' Y(0) is 0 after differencing, above every buffered sample, so the deepest
+                    ' one is taken.
                     MAY = Y(0)
                     For j = 0 To 19
-                        If MAY < YAVA(j) Then
+                        If MAY > YAVA(j) Then
                             MAY = YAVA(j)
                             xa = XAVA(j)
                         End If
@@ -234,7 +238,8 @@ out:
                 ' or above. For example, numavpos 25 becomes 19, and YAVA(19) down to YAVA(0) is
                 ' scanned.
                 If numavpos <> 0 Then
-                    MAY = Y(19)
+                    MAY = YAVA(19)
+                    xa = XAVA(19)
                     If numavpos >= 20 Then numavpos = 19
                     For j = 19 To 19 - numavpos Step -1
                         If MAY > YAVA(j) Then
@@ -333,7 +338,8 @@ out:
                 End If
             Else
                 If numavpos <> 0 Then
-                    MiY = Y(19)
+                    MiY = YAVA(19)
+                    xa = XAVA(19)
                     If numavpos >= 20 Then numavpos = 19
                     For j = 19 To 19 - numavpos Step -1
                         If MiY < YAVA(j) Then
@@ -390,7 +396,7 @@ out:
                     M = M + Y(i) * Psi(k)
                     k = k + 1
                 Else
-                    If j < 8 Then
+                    If i < 0 Then
                         M = M + Y(0) * Psi(k)
                         k = k + 1
                     End If

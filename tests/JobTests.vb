@@ -103,6 +103,11 @@ Public Class JobTests
                     Assert.Contains("+  2 X ^  1", f.Fit_Result.Text)
                     Assert.Contains("R^2 =", f.Fit_Result.Text)
                     Assert.True(f.Series_Exist("Fit"))
+                    ' A range of zero width fits the one point it holds, at x = 10.
+                    f.TextBox8.Text = "10.4"
+                    f.TextBox9.Text = "10.4"
+                    f.Fit_Compute.PerformClick()
+                    Assert.StartsWith("Y =  20" & vbCrLf, f.Fit_Result.Text)
                 End Sub)
     End Sub
 
