@@ -32,12 +32,12 @@ Module Baseline_corr
         Dim j As Short
 
         For n = 0 To Form1.ListBox1.Items.Count - 1
-            ' Each entry needs a ";" or spltAr(1) is out of range; Val gives 0 for non-numeric
-            ' text.
+            ' Each entry needs a ";" or spltAr(1) is out of range. CDbl reads the decimal separator
+            ' of the current culture, the one the entries are written with.
             spltAr = Split(Form1.ListBox1.Items(n), ";") 'Assign x,y values to array
 
-            xi(n) = Val(spltAr(0))
-            yi(n) = Val(spltAr(1))
+            xi(n) = CDbl(spltAr(0))
+            yi(n) = CDbl(spltAr(1))
         Next
         ' sorting array of X,Y values by X values
 
@@ -56,8 +56,10 @@ Module Baseline_corr
             Next
         Next
 
-        xmin = xmax = xi(1)
-        ymin = ymax = yi(1)
+        xmin = xi(1)
+        xmax = xi(1)
+        ymin = yi(1)
+        ymax = yi(1)
 
         ' defining the minimum and the maximum point
         For n = 0 To Form1.ListBox1.Items.Count - 1
@@ -183,7 +185,7 @@ Module Baseline_corr
     End Function
 
     ''' <summary>
-    ''' Rewrites the list sorted by x as "x ; y"; Val skips the spaces when it is parsed again.
+    ''' Rewrites the list sorted by x as "x ; y"; CDbl skips the spaces when it is parsed again.
     ''' </summary>
     Sub order_values()
         Dim yi(Form1.ListBox1.Items.Count) As Double
@@ -198,8 +200,8 @@ Module Baseline_corr
 
         For n = 0 To Form1.ListBox1.Items.Count - 1
             spltAr = Split(Form1.ListBox1.Items(n), ";") 'Assign x,y values to array
-            xi(n) = Val(spltAr(0))
-            yi(n) = Val(spltAr(1))
+            xi(n) = CDbl(spltAr(0))
+            yi(n) = CDbl(spltAr(1))
         Next
 
         For r = 0 To Form1.ListBox1.Items.Count - 1

@@ -61,7 +61,7 @@ Module Module2
     Public IsCBC As Boolean
     Public numevents As Short
 
-    Public Sub Form_On(ByVal Erros As Boolean)
+    Public Sub Form_On(ByRef Erros As Boolean)
         On Error GoTo 10
         Erros = False
         ' The total point count across all series decides whether the Fast chart types are used
@@ -192,7 +192,7 @@ Module Module2
         memcolorexpand = 1
     End Sub
 
-    Public Sub Form_Plot_On(ByVal Erros As Boolean)
+    Public Sub Form_Plot_On(ByRef Erros As Boolean)
         On Error GoTo 10
         Erros = False
         ' Axis formats are set before the tools are enabled, and a failure there skips enabling
@@ -246,7 +246,7 @@ Module Module2
         Erros = True
     End Sub
 
-    Public Sub Scale_Format(Optional ByVal Erros As Boolean = False)
+    Public Sub Scale_Format(Optional ByRef Erros As Boolean = False)
         Dim Maximo, Minimo As Double
         On Error GoTo 10
         ' The axes are recalculated first, so the view limits read below match the data now

@@ -289,7 +289,9 @@ Module Save_Load_Project
         fs_in.Close()
         MsgBox("Error opening the file!", vbCritical)
         Exit Sub
-20:     MsgBox("Error opening the file!", vbCritical)
+20:     myBW.Close()
+        fs_in.Close()
+        MsgBox("Error opening the file!", vbCritical)
 
     End Sub
     ''' <summary>
@@ -444,7 +446,8 @@ Module Save_Load_Project
         End With
         writer.Close()
         Exit Sub
-10:     MsgBox("Problem writing file!", vbCritical) 'Treat errors
+10:     If writer IsNot Nothing Then writer.Close()
+        MsgBox("Problem writing file!", vbCritical) 'Treat errors
     End Sub
 
     Public Sub Set_recent_Files(ByVal File As String)

@@ -165,6 +165,33 @@ Public Class JobTests
                     f.AppBS.PerformClick()
                     Assert.InRange(Ys(f, SeriesName(1)).Skip(10).Take(29).Select(Function(y) Math.Abs(y)).Max(), 0.0, 0.000001)
                 End Sub)
+        ' The preview starts at the axis minimum, here the first marked point (1, 14 / 3).
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    f.BaseLineCorrectionToolStripMenuItem.PerformClick()
+                    x_pos = 1
+                    f.Add_BS.PerformClick()
+                    x_pos = 40
+                    f.Add_BS.PerformClick()
+                    Assert.InRange(f.Chart1.Series("Baseline").Points(0).YValues(0), 4.666, 4.667)
+                    f.CleanBS.PerformClick()
+                End Sub)
+        ' Points marked at x = 5.5 and 20.5 under a culture that writes a decimal comma.
+        Dim half = IO.Path.Combine(IO.Path.GetTempPath(), "half.txt")
+        IO.File.WriteAllLines(half, Enumerable.Range(1, 50).Select(Function(i) (i / 2).ToString(Globalization.CultureInfo.InvariantCulture) & " " & i))
+        App.Open(f.OpenToolStripMenuItem, half)
+        App.Run(Sub()
+                    Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                    Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                    f.BaseLineCorrectionToolStripMenuItem.PerformClick()
+                    x_pos = 5.5
+                    f.Add_BS.PerformClick()
+                    x_pos = 20.5
+                    f.Add_BS.PerformClick()
+                    f.AppBS.PerformClick()
+                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                    Assert.InRange(Ys(f, SeriesName(1)).Skip(11).Take(29).Select(Function(y) Math.Abs(y)).Max(), 0.0, 0.000001)
+                End Sub)
     End Sub
 
     <Fact>
