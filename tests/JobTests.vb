@@ -227,6 +227,12 @@ Public Class JobTests
                     Assert.Equal(New Object() {name, second}, f.Series_list.Items.Cast(Of Object).ToArray())
                     Assert.Equal(2, f.Chart1.Series.Count)
                 End Sub)
+        ' Of two spikes the second is found, though the first lies deeper.
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("spikes.txt", Function(x) If(x = 19, 50, If(x = 60, 30, 0)), 100))
+        App.Run(Sub()
+                    f.ButtonMaxMin.PerformClick()
+                    Assert.Contains(60.0, f.Chart1.Series("MAX-MIN " & SeriesName(1)).Points.Select(Function(p) p.XValue))
+                End Sub)
     End Sub
 
     <Fact>
