@@ -120,6 +120,11 @@ Public Class JobTests
                     Assert.Contains("+  2 X ^  1", f.Fit_Result.Text)
                     Assert.Contains("R^2 =", f.Fit_Result.Text)
                     Assert.True(f.Series_Exist("Fit"))
+                    ' A range of zero width fits the one point it holds, at x = 10.
+                    f.TextBox8.Text = "10.4"
+                    f.TextBox9.Text = "10.4"
+                    f.Fit_Compute.PerformClick()
+                    Assert.StartsWith("Y =  20" & vbCrLf, f.Fit_Result.Text)
                 End Sub)
     End Sub
 
@@ -135,6 +140,31 @@ Public Class JobTests
                     f.TextBox6.Text = "40"
                     f.B_Compute.PerformClick()
                     Assert.InRange(Val(f.Int_Result.Text), 20900.0, 21100.0)
+                    ' Limits at the last x give no area; from 1.5 the sum starts at x = 2.
+                    f.TextBox6.Text = "50"
+                    f.TextBox5.Text = "50"
+                    f.B_Compute.PerformClick()
+                    Assert.Equal(0.0, Val(f.Int_Result.Text))
+                    f.TextBox5.Text = "1.5"
+                    f.TextBox6.Text = "10"
+                    f.B_Compute.PerformClick()
+                    Assert.InRange(Val(f.Int_Result.Text), 331.9, 332.1)
+                End Sub)
+        ' A bump over negative x, its baseline fitted on two segments.
+        Dim bump = IO.Path.Combine(IO.Path.GetTempPath(), "negative.txt")
+        IO.File.WriteAllLines(bump, Enumerable.Range(-50, 50).Select(Function(x) x & " " & Math.Max(0, 100 - (x + 25) ^ 2)))
+        App.Open(f.OpenToolStripMenuItem, bump)
+        App.Run(Sub()
+                    f.Integrate.PerformClick()
+                    f.Baseline_Select.Text = "Two Points in Segments"
+                    f.TextBox1.Text = "-45"
+                    f.TextBox2.Text = "-40"
+                    f.TextBox3.Text = "-15"
+                    f.TextBox4.Text = "-10"
+                    f.TextBox5.Text = "-40"
+                    f.TextBox6.Text = "-15"
+                    f.B_Compute.PerformClick()
+                    Assert.InRange(Val(f.Int_Result.Text), 1329.9, 1330.1)
                 End Sub)
     End Sub
 
@@ -154,6 +184,33 @@ Public Class JobTests
                     Assert.Equal(3, f.ListBox1.Items.Count)
                     f.AppBS.PerformClick()
                     Assert.InRange(Ys(f, SeriesName(1)).Skip(10).Take(29).Select(Function(y) Math.Abs(y)).Max(), 0.0, 0.000001)
+                End Sub)
+        ' The preview starts at the axis minimum, here the first marked point (1, 14 / 3).
+        App.Open(f.OpenToolStripMenuItem, Square)
+        App.Run(Sub()
+                    f.BaseLineCorrectionToolStripMenuItem.PerformClick()
+                    x_pos = 1
+                    f.Add_BS.PerformClick()
+                    x_pos = 40
+                    f.Add_BS.PerformClick()
+                    Assert.InRange(f.Chart1.Series("Baseline").Points(0).YValues(0), 4.666, 4.667)
+                    f.CleanBS.PerformClick()
+                End Sub)
+        ' Points marked at x = 5.5 and 20.5 under a culture that writes a decimal comma.
+        Dim half = IO.Path.Combine(IO.Path.GetTempPath(), "half.txt")
+        IO.File.WriteAllLines(half, Enumerable.Range(1, 50).Select(Function(i) (i / 2).ToString(Globalization.CultureInfo.InvariantCulture) & " " & i))
+        App.Open(f.OpenToolStripMenuItem, half)
+        App.Run(Sub()
+                    Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                    Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                    f.BaseLineCorrectionToolStripMenuItem.PerformClick()
+                    x_pos = 5.5
+                    f.Add_BS.PerformClick()
+                    x_pos = 20.5
+                    f.Add_BS.PerformClick()
+                    f.AppBS.PerformClick()
+                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                    Assert.InRange(Ys(f, SeriesName(1)).Skip(11).Take(29).Select(Function(y) Math.Abs(y)).Max(), 0.0, 0.000001)
                 End Sub)
     End Sub
 
@@ -205,6 +262,12 @@ Public Class JobTests
                     f.Find_Max.Checked = True
                     f.Find_Min.Checked = False
                     Assert.Equal({30.0}, minima)
+                End Sub)
+        ' Of two spikes the second is found, though the first lies deeper.
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("spikes.txt", Function(x) If(x = 19, 50, If(x = 60, 30, 0)), 100))
+        App.Run(Sub()
+                    f.ButtonMaxMin.PerformClick()
+                    Assert.Contains(60.0, f.Chart1.Series("MAX-MIN " & SeriesName(1)).Points.Select(Function(p) p.XValue))
                 End Sub)
     End Sub
 
