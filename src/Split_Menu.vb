@@ -55,11 +55,10 @@ Public Class Split_Menu
         Dim xseries As Double
         Dim iposition As Integer
 
-        ' This lookup runs before On Error is set, so label 10 does not catch a failure here.
-        SeriesChart = Form1.Chart1.Series(Series_List_Split.Text)
-        ' Later failures jump to label 10. Steps already done, such as removing the original
-        ' series, are not undone.
+        ' Failures, from this lookup on, jump to label 10. Steps already done, such as removing
+        ' the original series, are not undone.
         On Error GoTo 10
+        SeriesChart = Form1.Chart1.Series(Series_List_Split.Text)
         With Form1
 
             serie = Convert.ToString(Series_List_Split.Text)
@@ -112,8 +111,8 @@ Public Class Split_Menu
             ' to 20 split at 12 turns the left points 5..12 into 0..7.
             xseries = Yi(ii)
             ' The loop runs at least once, so the first point always goes left. It stops at the
-            ' first x above x_lim, so a point exactly at x_lim stays on the left. Points are read
-            ' in stored order.
+            ' first x above x_lim, so a point exactly at x_lim stays on the left, or after the last
+            ' point, which leaves the right part empty. Points are read in stored order.
             Do
                 If CheckBox1.Checked = False Then
                     .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(Yi(ii), Yk(ii))
@@ -143,7 +142,7 @@ Public Class Split_Menu
                     End If
                 End If
                 ii = ii + 1
-            Loop Until Yi(ii) > x_lim
+            Loop Until ii = Np OrElse Yi(ii) > x_lim
             ' save limits of the new series
             MaxY(CountSeries) = ymax
             MinY(CountSeries) = ymin
@@ -208,7 +207,7 @@ Public Class Split_Menu
             MinY(CountSeries) = ymin
             MaxX(CountSeries) = x_1i
             MinX(CountSeries) = x_2f
-            NPoints(CountSeries) = ii
+            NPoints(CountSeries) = jj
             '
             ' Get total points and limits of all series
             '
@@ -278,10 +277,10 @@ Public Class Split_Menu
             For ii = 1 To CountSeries
                 'find out series location
                 idel = idel + 1
-                ' Matching the selected name pushes idel one ahead of ii, so every later entry
-                ' moves down a slot. Example: with A, B, C and B selected, the lists become A, C
-                ' and CountSeries becomes 2.
-                If SeriesName(ii) = .Series_list.Text Then
+                ' Matching the removed series' name pushes idel one ahead of ii, so every later
+                ' entry moves down a slot. Example: with A, B, C and B removed, the lists become A,
+                ' C and CountSeries becomes 2.
+                If SeriesName(ii) = serie.Name Then
                     idel = idel + 1
                     Colors = chtColor(ii)
                 End If
@@ -291,6 +290,8 @@ Public Class Split_Menu
                     chtColor(ii) = chtColor(idel)
                     MaxY(ii) = MaxY(idel)
                     MinY(ii) = MinY(idel)
+                    MaxX(ii) = MaxX(idel)
+                    MinX(ii) = MinX(idel)
                     NPoints(ii) = NPoints(idel)
                 End If
             Next ii
@@ -302,8 +303,8 @@ Public Class Split_Menu
             'remove graph serie and combo list
             '
             .Chart1.Series.Remove(serie)
-            ' The entry is removed by the combo's current text, the same name matched above.
-            .Series_list.Items.Remove(.Series_list.Text)
+            ' The entry is removed by the series' name, the same name matched above.
+            .Series_list.Items.Remove(serie.Name)
 
             '       
             ' update text

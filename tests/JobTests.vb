@@ -60,6 +60,42 @@ Public Class JobTests
                     Assert.Equal(20, f.Chart1.Series(name & "_LEFT").Points.Count)
                     Assert.Equal(30, f.Chart1.Series(name & "_RIGHT").Points.Count)
                     Assert.False(f.Series_Exist(name))
+                    ' At the last x everything goes left, and the right part is empty.
+                    f.Split_Data.PerformClick()
+                    dialog = EasyGraph2.My.MyProject.Forms.Split_Menu
+                    dialog.Series_List_Split.Text = name & "_LEFT"
+                    dialog.Xi.Text = "20"
+                    dialog.Button2.PerformClick()
+                    Assert.Equal(20, f.Chart1.Series(name & "_LEFT_LEFT").Points.Count)
+                    Assert.Equal(0, f.Chart1.Series(name & "_LEFT_RIGHT").Points.Count)
+                    ' With no series picked, nothing is removed.
+                    f.Split_Data.PerformClick()
+                    EasyGraph2.My.MyProject.Forms.Split_Menu.Series_List_Split.SelectedIndex = -1
+                    EasyGraph2.My.MyProject.Forms.Split_Menu.Button2.PerformClick()
+                    Assert.Equal(3, CountSeries)
+                End Sub)
+        ' The series picked in the dialog is split, not the one selected in the main window.
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Open(f.AddToolStripMenuItem, App.DataFile("short.txt", Function(x) x, 20))
+        App.Run(Sub()
+                    Dim name = SeriesName(1), other = SeriesName(2)
+                    f.Series_list.Text = other
+                    f.Split_Data.PerformClick()
+                    Dim dialog = EasyGraph2.My.MyProject.Forms.Split_Menu
+                    dialog.Series_List_Split.Text = name
+                    dialog.Xi.Text = "20"
+                    dialog.Button2.PerformClick()
+                    Assert.Equal(New String() {other, name & "_LEFT", name & "_RIGHT"}, SeriesName.Skip(1).Take(CountSeries).ToArray())
+                    Assert.Equal(SeriesName.Skip(1).Take(3), Enumerable.Range(0, f.Chart1.Series.Count).Select(Function(i) f.Chart1.Series(i).Name))
+                End Sub)
+        ' 8000 points split in two stay under the 10000 points that switch to FastLine.
+        App.Open(f.OpenToolStripMenuItem, App.DataFile("long.txt", Function(x) x, 8000))
+        App.Run(Sub()
+                    Dim name = SeriesName(1)
+                    f.Split_Data.PerformClick()
+                    EasyGraph2.My.MyProject.Forms.Split_Menu.Xi.Text = "4000"
+                    EasyGraph2.My.MyProject.Forms.Split_Menu.Button2.PerformClick()
+                    Assert.Equal(DataVisualization.Charting.SeriesChartType.Line, f.Chart1.Series(name & "_RIGHT").ChartType)
                 End Sub)
     End Sub
 
