@@ -3,7 +3,8 @@ Public Class ChartLimits
 
     Private Sub Apply_Click(sender As Object, e As EventArgs) Handles Apply.Click
         ' Val reads only the leading number, with a period as the decimal point, and gives 0 for
-        ' empty or non-numeric text, e.g. "12.5abc" becomes 12.5.
+        ' empty or non-numeric text, e.g. "12.5abc" becomes 12.5. The refresh buttons write with
+        ' Str, which uses a period in every locale.
         Form1.Chart1.ChartAreas(0).AxisX.Maximum = Val(Xmax.Text)
         Form1.Chart1.ChartAreas(0).AxisX.Minimum = Val(Xmin.Text)
         Form1.Chart1.ChartAreas(0).AxisY.Maximum = Val(Ymax.Text)
@@ -37,8 +38,8 @@ Public Class ChartLimits
                 If xvalueu > mxnow Then mxnow = xvalueu 'and compare them to the ones already read...
             Next
         Next
-        Xmax.Text = mxnow.ToString
-        Xmin.Text = mnnow.ToString
+        Xmax.Text = Str(mxnow)
+        Xmin.Text = Str(mnnow)
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -56,7 +57,7 @@ Public Class ChartLimits
                 If xvalueu > mxnow Then mxnow = xvalueu 'and compare them to the ones already read...
             Next
         Next
-        Ymax.Text = mxnow.ToString
-        Ymin.Text = mnnow.ToString
+        Ymax.Text = Str(mxnow)
+        Ymin.Text = Str(mnnow)
     End Sub
 End Class

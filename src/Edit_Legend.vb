@@ -39,7 +39,8 @@ Public Class Edit_Legend
 
     Sub Apply_Changes()
 
-        ' Any runtime error shows the message, and renames already done are kept.
+        ' Any runtime error shows the message, and renames already done are kept. Button1 is
+        ' disabled only once the changes are applied.
         On Error GoTo 10
 
         Dim HL_CHECKED As Boolean
@@ -71,7 +72,11 @@ bababa:
         Dim tmpselser As String
 
         ' SeriesName and Secondary are 1-based while the list and chart series are 0-based, so
-        ' list item 0 maps to SeriesName(1).
+        ' list item 0 maps to SeriesName(1). Each series to rename first takes a passing name
+        ' that no list entry has, so two series can swap names without a clash in the chart.
+        For i = 1 To CountSeries
+            If Not Convert.ToString(ListBox.Items(i - 1)) = Form1.Chart1.Series(i - 1).Name Then Form1.Chart1.Series(i - 1).Name = Chr(1) & i
+        Next
         For i = 1 To CountSeries
             If Not Convert.ToString(ListBox.Items(i - 1)) = Form1.Chart1.Series(i - 1).Name Then
                 SeriesName(i) = Convert.ToString(ListBox.Items(i - 1))
@@ -93,13 +98,14 @@ bababa:
 
         RecordNewTempFile()
 
+        Button1.Enabled = False
         Exit Sub
 10:
         MsgBox("Something went wrong. Please Try again!", MsgBoxStyle.Critical)
+        If HL_CHECKED = True Then Form1.HooverLine.Checked = True
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Apply_Changes()
-        Button1.Enabled = False
     End Sub
 End Class

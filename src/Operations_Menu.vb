@@ -311,10 +311,16 @@ LabelErr:
             MaxXTot = Form1.Chart1.ChartAreas(0).AxisX.Maximum
             max = Form1.Chart1.ChartAreas(0).AxisY.Maximum
             min = Form1.Chart1.ChartAreas(0).AxisY.Minimum
-            NPoints(CountSeries) = Nvalues - 1
+            NPoints(Serie_Nub(YISeries)) = Nvalues - 1
             Apply.Enabled = False
-        Else
+        ElseIf Opp.Text = "Multiplication" Or Opp.Text = "Division" Then
 
+            ' Val gives 0 for an empty or non-numeric value, and dividing by it would leave only
+            ' infinite values, so the series is kept.
+            If Opp.Text = "Division" And Val(Constant.Text) = 0 Then
+                MsgBox("Please enter a value other than zero to divide by.", MsgBoxStyle.Critical)
+                Exit Sub
+            End If
             ' This overwrites the source series in place. The points were copied into X and Y
             ' first because they are cleared here. Applying x2 twice gives x4.
             Form1.Chart1.Series(YSeries).Points.Clear()

@@ -110,6 +110,15 @@ Public Class JobTests
                     dialog.Constant.Text = "3"
                     dialog.OkButton.PerformClick()
                     Assert.Equal(300.0, Ys(f, SeriesName(1)).Max())
+                    ' Division by an empty value, or an operation name typed that is not listed,
+                    ' leaves the data as it is.
+                    For Each op In {"Division", "Multiply"}
+                        f.Operations.PerformClick()
+                        dialog.Opp.Text = op
+                        dialog.Constant.Text = ""
+                        dialog.OkButton.PerformClick()
+                        Assert.Equal(300.0, Ys(f, SeriesName(1)).Max())
+                    Next
                 End Sub)
     End Sub
 
