@@ -165,6 +165,7 @@ L1:     'Limites incorrectos
         Exit Sub
 L2:     'Error
 30:     MsgBox("Sorry! Something went wrong. Please try again.", MsgBoxStyle.OkOnly)
+        Estado = False
     End Sub
 
     ''' <summary>

@@ -24,14 +24,15 @@ Public Class Open_file
             .Multiselect = True
             .Title = "Open File"
             .Filter = "ALL File|*.*"
-            .ShowDialog()
+            iii = .ShowDialog()
         End With
         Filename = OpenFile1.FileNames
-        If iii = 7 Then Exit Sub 'pressed cancel
+        If iii = DialogResult.Cancel Then Exit Sub 'pressed cancel
 
+        ' The extension is the text after the last dot, as in Open_Explorer_File.
         Chk_filename = Split(Filename(0), ".")
         If Chk_filename.Length > 1 Then
-            If Chk_filename(1) = "egf" Or Chk_filename(1) = "EGF" Then
+            If Chk_filename(Chk_filename.Length - 1) = "egf" Or Chk_filename(Chk_filename.Length - 1) = "EGF" Then
                 Load_Project(Filename(0), True, e)
                 Focus_OFF()
                 Me.Text = "EasyGraph 2.0 - " + Filename(0)
@@ -115,7 +116,7 @@ Public Class Open_file
                 SaveSetting("MyApp", "MEMFILE", "FILE10", File_Path(10))
                 Me.Close()
                 Exit Sub
-            ElseIf Chk_filename(1) = "CBC" Or Chk_filename(1) = "cbc" Then
+            ElseIf Chk_filename(Chk_filename.Length - 1) = "CBC" Or Chk_filename(Chk_filename.Length - 1) = "cbc" Then
                 IsCBC = True
             End If
         End If
@@ -335,19 +336,20 @@ Public Class Open_file
                     Next
 
                     ' The last saved choice is text such as "Column 5", and the number after the
-                    ' space is reused. With labels on, the first two labels are chosen instead.
+                    ' space is reused; a saved label gives its second word's number, or 0. With
+                    ' labels on, the first two labels are chosen instead.
                     KeyX = GetSetting("MyApp", "OpenFile", "Col_X", "Column 1")
                     KeyY = GetSetting("MyApp", "OpenFile", "Col_Y", "Column 2")
 
                     Dim test() As String '' Extract the prefered Col_X. Data Format is like Column 5
                     test = Split(KeyX, " ")
-                    If test.Count > 1 Then Col_X = CInt(test(1))
+                    If test.Count > 1 Then Col_X = Val(test(1))
 
                     '' Extract the prefered Col_Y
                     test = Split(KeyY, " ")
-                    If test.Count > 1 Then Col_Y = CInt(test(1))
+                    If test.Count > 1 Then Col_Y = Val(test(1))
 
-                    If Col_X <= jj And Col_Y <= jj Then ''Found the right col_X and Col_Y, the table may have added/removes columns 
+                    If Col_X <= Zero And Col_Y <= Zero Then ''Found the right col_X and Col_Y, the table may have added/removes columns 
                         If CheckUseLabels.Checked = True Then
                             Xvalue_col.Text = Header(1)
                             Yvalue_col.Text = Header(2)
@@ -517,8 +519,8 @@ Public Class Open_file
             Form1.HooverLine.Checked = False
             ' Past 30 series the per-series arrays grow with Preserve, so existing names, colours
             ' and statistics are kept. The new slots get colours from Series_colors_expand.
-            If (CountSeries + (ListBox1.Items.Count * UBound(str))) > 30 Then
-                Dim Rr As Integer = (ListBox1.Items.Count * UBound(str)) + 1
+            If (CountSeries + (ListBox1.Items.Count * (UBound(str) + 1))) > 30 Then
+                Dim Rr As Integer = ListBox1.Items.Count * (UBound(str) + 1)
                 '           30 series maximum.
 
                 For i = 1 To Rr
@@ -609,14 +611,10 @@ Public Class Open_file
                         Key = Split(ListBox1.Items(jj), ":")
                         CountSeries = CountSeries + 1
                         For i = 1 To Xvalue_col.Items.Count
-                            Dim sArr() As String
-                            sArr = Split(Key(1), " ")
-                            ' Only the first space-separated word after "X Values:" or "Y Values:"
-                            ' is compared with the label list, so matching works only for labels
-                            ' that are one word without a colon.
-                            If sArr(1) = CStr(Xvalue_col.Items(i - 1)) Then XData(CountSeries) = i
-                            sArr = Split(Key(6), " ")
-                            If sArr(1) = CStr(Yvalue_col.Items(i - 1)) Then YData(CountSeries) = i
+                            ' The text after "X Values:" or "Y Values:", trimmed, is compared with
+                            ' the label list, so matching works for labels without a colon.
+                            If Trim(Key(1)) = CStr(Xvalue_col.Items(i - 1)) Then XData(CountSeries) = i
+                            If Trim(Key(6)) = CStr(Yvalue_col.Items(i - 1)) Then YData(CountSeries) = i
                         Next
 
                         SeriesName(CountSeries) = File(NSeries) + " - " + Convert.ToString(Xvalue_col.Items(XData(CountSeries) - 1)) + " vs " + Convert.ToString(Yvalue_col.Items(YData(CountSeries) - 1))

@@ -30,6 +30,28 @@ Public Class SeriesTests
                     Assert.Equal(100.0, f.Chart1.ChartAreas(0).AxisY.Maximum)
                     Assert.True(f.AddToolStripMenuItem.Enabled)
                 End Sub)
+        ' Select File(s) loads a project in a folder with a dot in its name as a project.
+        Dim project = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "v1.2")).FullName, "p.egf")
+        App.Run(Sub()
+                    Save_Load_Project.Save_Project(project)
+                    f.OpenToolStripMenuItem.PerformClick()
+                End Sub)
+        Dim picked = f.BeginInvoke(Sub() EasyGraph2.My.MyProject.Forms.Open_file.Button1.PerformClick())
+        Dim files As Form = Nothing
+        For i = 1 To 100
+            Threading.Thread.Sleep(50)
+            files = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.GetType().Name = "DialogForm" AndAlso d.Visible)
+            If files IsNot Nothing Then Exit For
+        Next
+        files.Invoke(Sub()
+                         files.Controls.OfType(Of ComboBox).Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = project
+                         files.Controls.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                     End Sub)
+        Assert.True(picked.AsyncWaitHandle.WaitOne(5000))
+        App.Run(Sub()
+                    Assert.Equal(1, CountSeries)
+                    Assert.True(f.Enabled)
+                End Sub)
     End Sub
 
     <Fact>
@@ -51,6 +73,44 @@ Public Class SeriesTests
                     f.Series_list.SelectedIndex = 0
                     Assert.Equal(SeriesName(1), f.Series_list.Text)
                 End Sub)
+        ' Past 30 series the per-series arrays grow.
+        For i = 3 To 31
+            App.Open(f.AddToolStripMenuItem, App.DataFile("more" & i & ".txt", Function(x) x + i, 20))
+        Next
+        App.Run(Sub() Assert.Equal({31, 31}, {CountSeries, f.Chart1.Series.Count}))
+    End Sub
+
+    <Fact>
+    Public Sub Open_takes_the_columns_picked_by_their_labels()
+        Dim f = App.Form()
+        Dim labels = IO.Path.Combine(IO.Path.GetTempPath(), "labels.txt")
+        IO.File.WriteAllLines(labels, {"Time s" & vbTab & "Temp C" & vbTab & "Flow"}.Concat(Enumerable.Range(1, 30).Select(Function(x) x & vbTab & 2 * x & vbTab & 3 * x)))
+        For pass = 1 To 2
+            App.Open(f.OpenToolStripMenuItem, labels)
+            App.Run(Sub()
+                        Dim dialog = EasyGraph2.My.MyProject.Forms.Open_file
+                        dialog.CheckUseLabels.Checked = True
+                        dialog.Label_Series.Text = "1"
+                        dialog.DataLine.Text = "2"
+                        ' The second time, the labels saved by the first load are read back.
+                        Assert.True(dialog.Button2.Enabled)
+                        If pass = 1 Then
+                            dialog.Xvalue_col.SelectedIndex = 0
+                            dialog.Yvalue_col.SelectedIndex = 1
+                            dialog.Button2.PerformClick()
+                            dialog.Done.PerformClick()
+                            Assert.Equal(30, f.Chart1.Series(labels & " - Time s vs Temp C").Points.Count)
+                        Else
+                            ' A saved column past the file's last one is not preselected.
+                            SaveSetting("MyApp", "OpenFile", "Col_X", "Column 1")
+                            SaveSetting("MyApp", "OpenFile", "Col_Y", "Column 4")
+                            dialog.CheckUseLabels.Checked = False
+                            dialog.Button2.PerformClick()
+                            Assert.Equal(1, dialog.ListBox1.Items.Count)
+                            dialog.Button4.PerformClick()
+                        End If
+                    End Sub)
+        Next
     End Sub
 
     <Fact>
