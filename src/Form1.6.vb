@@ -497,7 +497,7 @@ L0:
 
 	''' <summary>
 	''' Removes one analysis series and compacts the parallel arrays SeriesName, chtColor, MaxY,
-	''' MinY and NPoints. If only one series is listed, Form_Off is called instead and nothing is
+	''' MinY, MaxX, MinX and NPoints. If only one series is listed, Form_Off is called instead and nothing is
 	''' removed here.
 	''' </summary>
 	Public Sub Clean_series(serie As Series)
@@ -528,6 +528,8 @@ L0:
 					chtColor(i) = chtColor(Ic)
 					MaxY(i) = MaxY(Ic)
 					MinY(i) = MinY(Ic)
+					MaxX(i) = MaxX(Ic)
+					MinX(i) = MinX(Ic)
 					NPoints(i) = NPoints(Ic)
 				End If
 			Next

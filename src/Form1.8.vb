@@ -133,10 +133,10 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripButton3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton3.Click
-        ChartLimits.Xmin.Text = Chart1.ChartAreas(0).AxisX.Minimum.ToString
-        ChartLimits.Xmax.Text = Chart1.ChartAreas(0).AxisX.Maximum.ToString
-        ChartLimits.Ymin.Text = Chart1.ChartAreas(0).AxisY.Minimum.ToString
-        ChartLimits.Ymax.Text = Chart1.ChartAreas(0).AxisY.Maximum.ToString
+        ChartLimits.Xmin.Text = Str(Chart1.ChartAreas(0).AxisX.Minimum)
+        ChartLimits.Xmax.Text = Str(Chart1.ChartAreas(0).AxisX.Maximum)
+        ChartLimits.Ymin.Text = Str(Chart1.ChartAreas(0).AxisY.Minimum)
+        ChartLimits.Ymax.Text = Str(Chart1.ChartAreas(0).AxisY.Maximum)
         ChartLimits.Show()
     End Sub
 

@@ -102,7 +102,7 @@ Public Class PlotTests
                     forms.AboutForm.OK.PerformClick()
                     Assert.True(f.Enabled)
                 End Sub)
-        ' Refresh then OK keeps the decimals where a comma is the decimal separator.
+        ' OK, and Refresh then OK, keep the decimals where a comma is the decimal separator.
         Dim halves = IO.Path.Combine(IO.Path.GetTempPath(), "halves.txt")
         IO.File.WriteAllLines(halves, Enumerable.Range(0, 20).Select(Function(i) i & ".5 " & i & ".25"))
         App.Open(f.OpenToolStripMenuItem, halves)
@@ -110,14 +110,19 @@ Public Class PlotTests
                     Dim limits = EasyGraph2.My.MyProject.Forms.ChartLimits, culture = Threading.Thread.CurrentThread.CurrentCulture
                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                     f.ToolStripButton3.PerformClick()
+                    limits.OK.PerformClick()
+                    Dim shown = {f.Chart1.ChartAreas(0).AxisX.Minimum, f.Chart1.ChartAreas(0).AxisY.Minimum}
+                    f.ToolStripButton3.PerformClick()
                     limits.RefreshX.PerformClick()
                     limits.Button1.PerformClick()
                     limits.OK.PerformClick()
                     Threading.Thread.CurrentThread.CurrentCulture = culture
                     Dim area = f.Chart1.ChartAreas(0)
-                    Assert.Equal({0.5, 19.5, 0.25}, {area.AxisX.Minimum, area.AxisX.Maximum, area.AxisY.Minimum})
+                    Dim refreshed = {area.AxisX.Minimum, area.AxisX.Maximum, area.AxisY.Minimum}
                     ' The limits go back to automatic for the other tests.
                     area.AxisX.Minimum = Double.NaN : area.AxisX.Maximum = Double.NaN : area.AxisY.Minimum = Double.NaN : area.AxisY.Maximum = Double.NaN
+                    Assert.Equal({0.5, 19.5, 0.25}, refreshed)
+                    Assert.Equal({0.5, 0.25}, shown)
                 End Sub)
     End Sub
 End Class

@@ -147,5 +147,14 @@ Public Class SeriesTests
                     Assert.False(f.Chart1.Visible)
                     Assert.True(f.PictureBox1.Visible)
                 End Sub)
+        ' Closing a middle series: the next one, x from 1 to 20, keeps its own x limits.
+        App.Open(f.OpenToolStripMenuItem, Line)
+        App.Open(f.AddToolStripMenuItem, Square)
+        App.Open(f.AddToolStripMenuItem, App.DataFile("short.txt", Function(x) x, 20))
+        App.Run(Sub()
+                    f.Series_list.Text = SeriesName(2)
+                    App.Click(f.Close_series)
+                End Sub, "Yes")
+        App.Run(Sub() Assert.Equal(19, DataPosition(SeriesName(2), 30)))
     End Sub
 End Class
