@@ -35,6 +35,9 @@ Public Class SeriesTests
         App.Run(Sub()
                     Save_Load_Project.Save_Project(project)
                     f.OpenToolStripMenuItem.PerformClick()
+                    ' Mono's dialog would open in the folder it last saw, and hang on a typed path if
+                    ' that folder is gone.
+                    EasyGraph2.My.MyProject.Forms.Open_file.OpenFile1.InitialDirectory = IO.Path.GetDirectoryName(project)
                 End Sub)
         Dim picked = f.BeginInvoke(Sub() EasyGraph2.My.MyProject.Forms.Open_file.Button1.PerformClick())
         Dim files As Form = Nothing
