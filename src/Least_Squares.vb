@@ -1,4 +1,4 @@
-Module Module3
+Module Least_Squares
     ' MyArray[x, 1...n]: x-value at index 0, y-value at index 1
     ' Order: [0 .. n] with '0' fixing only the y-offset and '1' for linear problems
     ' flg_ThroughOrigin: instead fixing the y-offset (intercept) it's forced to be 0.

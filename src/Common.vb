@@ -1,4 +1,4 @@
-Module Module2
+Module Common
     Public NameCore As String
     Public ntotal As Long
     ''' <summary>
