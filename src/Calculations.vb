@@ -6,7 +6,6 @@ Module Calculations
         Dim numpontos As Integer
         Dim pos As Integer
         Dim NomeS As String
-        Dim resuduo_ab As Boolean
         Dim Res As Double
 
         NomeS = Form1.Series_list.Text
@@ -42,8 +41,7 @@ out:
         ' LeastSquareFit gives at most numpontos - 1 as the order; the same cap keeps Plot_Fit and
         ' the report within the coefficients it returns.
         Order = Math.Min(Ordem, numpontos - 1)
-        resuduo_ab = Origem
-        PolyNomialCoef = LeastSquareFit(RawData, Order, resuduo_ab, 0, 0, 1)
+        PolyNomialCoef = LeastSquareFit(RawData, Order, Origem, 0, 0, 1)
 
         ' k - 1 is the last filled row index of RawData.
         Res = CorrCoeff(RawData, PolyNomialCoef, Order, k - 1)

@@ -51,12 +51,12 @@ Public Class Edit_Legend
             For i = 0 To CountSeries - 1
                 ' Every pair of list entries is compared, skipping an entry against itself; one
                 ' duplicate stops the method before any series is renamed.
-                If Not ListBox.Items(ii) = ListBox.Items(i) Then GoTo bababa
+                If Not ListBox.Items(ii) = ListBox.Items(i) Then GoTo NextEntry
                 If Not ii = i Then
                     MsgBox("Each series must have a unique name!", MsgBoxStyle.Critical)
                     Exit Sub
                 End If
-bababa:
+NextEntry:
             Next
         Next
 

@@ -2351,9 +2351,9 @@ Partial Public Class Form1
 
     Private Sub CheckAssociationsToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckAssociationsToolStripMenuItem.Click
 
-        Dim AssociationCzech As Boolean
-        AssociationCzech = (MsgBox("Do you want EasyGraph to be your default program for *.egf files?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes)
-        If AssociationCzech = True Then
+        Dim Associate As Boolean
+        Associate = (MsgBox("Do you want EasyGraph to be your default program for *.egf files?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes)
+        If Associate = True Then
             CheckAssociation()
         End If
     End Sub

@@ -47,14 +47,13 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        Dim MaxPeaksDetected() As Double
-        Dim MinPeaksDetected() As Double
+        Dim XData() As Double
+        Dim YData() As Double
 
-        ' Despite their names, these arrays carry the X values (MaxPeaksDetected) and Y values
-        ' (MinPeaksDetected) of every point in the series. Their upper bound is NPoints, one more
-        ' than the points copied in.
-        ReDim MaxPeaksDetected(NPoints(MData))
-        ReDim MinPeaksDetected(NPoints(MData))
+        ' These arrays carry the X and Y values of every point in the series. Their upper bound
+        ' is NPoints, one more than the points copied in.
+        ReDim XData(NPoints(MData))
+        ReDim YData(NPoints(MData))
 
         ' Reset before the maxima stage so that, with Find_Max unchecked, a count from an earlier
         ' run does not reach the exit test and plotting below.
@@ -67,11 +66,11 @@ Partial Public Class Form1
             ' be searched and plotted.
             If Find_Max.Checked = True Then
                 For M = 0 To NPoints(MData) - 1
-                    MaxPeaksDetected(M) = Chart1.Series(SerieN).Points(M).XValue
-                    MinPeaksDetected(M) = Chart1.Series(SerieN).Points(M).YValues(0)
+                    XData(M) = Chart1.Series(SerieN).Points(M).XValue
+                    YData(M) = Chart1.Series(SerieN).Points(M).YValues(0)
                 Next
 
-                Call GET_MAx(MaxPeaksDetected, MinPeaksDetected)
+                Call GET_MAx(XData, YData)
                 ReDim Xg(PeakWindow)
                 ReDim YG(PeakWindow)
                 ReDim Xmax(conta_max)
@@ -175,11 +174,11 @@ Partial Public Class Form1
             If Find_Min.Checked = True Then
 
                 For M = 0 To NPoints(MData) - 1
-                    MaxPeaksDetected(M) = Chart1.Series(SerieN).Points(M).XValue
-                    MinPeaksDetected(M) = Chart1.Series(SerieN).Points(M).YValues(0)
+                    XData(M) = Chart1.Series(SerieN).Points(M).XValue
+                    YData(M) = Chart1.Series(SerieN).Points(M).YValues(0)
                 Next
 
-                Call GET_Min(MaxPeaksDetected, MinPeaksDetected)
+                Call GET_Min(XData, YData)
 
                 ReDim Xg(PeakWindow)
                 ReDim YG(PeakWindow)

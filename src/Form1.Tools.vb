@@ -703,7 +703,7 @@ L0:
 	''' <summary>
 	''' This handler is wired to Show_Labels, so toggling labels reruns FindPeaks.
 	''' </summary>
-	Private Sub Preview_Peaks_CheckedChanged(sender As Object, e As EventArgs) Handles Show_Labels.CheckedChanged
+	Private Sub Show_Labels_CheckedChanged(sender As Object, e As EventArgs) Handles Show_Labels.CheckedChanged
 		FindPeaks()
 	End Sub
 

@@ -62,11 +62,11 @@ Partial Public Class Form1
         End Try
         Series_list.Refresh()
         nameserie = Series_list.Text
-        Dim irescar As Integer = Serie_Nub(nameserie)
+        Dim n_serie As Integer = Serie_Nub(nameserie)
         If ColorDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         ' The colour is kept per series index in chtColor as well as set on the chart series.
-        chtColor(irescar) = ColorDialog1.Color
-        Chart1.Series(SeriesName(irescar)).Color = chtColor(irescar)
+        chtColor(n_serie) = ColorDialog1.Color
+        Chart1.Series(SeriesName(n_serie)).Color = chtColor(n_serie)
         Series_list.Items.Clear()
         Dim res As Integer
         ' The series list is rebuilt 1-based over CountSeries so the entries show the new colour.
@@ -211,7 +211,7 @@ Partial Public Class Form1
         Dim x() As Double
         Dim y() As Double
         Dim i As Integer
-        Dim irescar As Integer
+        Dim n_serie As Integer
         Dim LimX As String()
         Dim max_x As Double
         Dim min_x As Double
@@ -233,12 +233,12 @@ Partial Public Class Form1
             If pos_cut < 0 Then
                 Exit Sub
             Else
-                irescar = Serie_Nub(nameserie)
-                ReDim x(NPoints(irescar))
-                ReDim y(NPoints(irescar))
+                n_serie = Serie_Nub(nameserie)
+                ReDim x(NPoints(n_serie))
+                ReDim y(NPoints(n_serie))
                 ' Kept points go into 1-based slots, since the counter rises before each store.
                 ' Arrays sized NPoints can hold every point.
-                For i = pos_cut To NPoints(irescar) - 1
+                For i = pos_cut To NPoints(n_serie) - 1
                     m_seriestotal = m_seriestotal + 1
                     x(m_seriestotal) = Chart1.Series(nameserie).Points(i).XValue
                     y(m_seriestotal) = Chart1.Series(nameserie).Points(i).YValues(0)
@@ -269,11 +269,11 @@ Partial Public Class Form1
                 For i = 1 To m_seriestotal
                     Chart1.Series(nameserie).Points.AddXY(x(i), y(i))
                 Next i
-                MaxY(irescar) = max_y
-                MinY(irescar) = min_y
-                MaxX(irescar) = max_x
-                MinX(irescar) = min_x
-                NPoints(irescar) = m_seriestotal
+                MaxY(n_serie) = max_y
+                MinY(n_serie) = min_y
+                MaxX(n_serie) = max_x
+                MinX(n_serie) = min_x
+                NPoints(n_serie) = m_seriestotal
             End If
         Next
         ntotal = 0
@@ -322,7 +322,7 @@ Partial Public Class Form1
         Dim x() As Double
         Dim y() As Double
         Dim i As Integer
-        Dim irescar As Integer
+        Dim n_serie As Integer
         Dim LimX As String()
         Dim max_x As Double
         Dim min_x As Double
@@ -340,10 +340,10 @@ Partial Public Class Form1
             If pos_cut < 0 Then
                 Exit Sub
             Else
-                irescar = Serie_Nub(nameserie)
-                ReDim x(NPoints(irescar))
-                ReDim y(NPoints(irescar))
-                For i = 0 To NPoints(irescar) - 1
+                n_serie = Serie_Nub(nameserie)
+                ReDim x(NPoints(n_serie))
+                ReDim y(NPoints(n_serie))
+                For i = 0 To NPoints(n_serie) - 1
                     m_seriestotal = m_seriestotal + 1
                     x(m_seriestotal) = Chart1.Series(nameserie).Points(i).XValue
                     y(m_seriestotal) = Chart1.Series(nameserie).Points(i).YValues(0)
@@ -377,11 +377,11 @@ Partial Public Class Form1
                 For i = 1 To m_seriestotal
                     Chart1.Series(nameserie).Points.AddXY(x(i), y(i))
                 Next i
-                MaxY(irescar) = max_y
-                MinY(irescar) = min_y
-                MaxX(irescar) = max_x
-                MinX(irescar) = min_x
-                NPoints(irescar) = m_seriestotal
+                MaxY(n_serie) = max_y
+                MinY(n_serie) = min_y
+                MaxX(n_serie) = max_x
+                MinX(n_serie) = min_x
+                NPoints(n_serie) = m_seriestotal
             End If
         Next
         ntotal = 0
@@ -465,16 +465,12 @@ Partial Public Class Form1
     Sub SmothMovingAverage(series As String)
 
         Dim average_steps, averages As Integer
-        Dim has_to_be_paired As Double
         Dim summation As Double
         Dim avg As Integer
         Dim y_smoth(Chart1.Series(series).Points.Count) As Double
-        Dim irescar As Integer
         Dim average_preview As String
         Dim weights(9) As Double
         Dim i_ave As Integer
-
-        irescar = Serie_Nub(series)
 
         average_preview = "Preview"
 
@@ -513,12 +509,7 @@ Partial Public Class Form1
             weights = {0.01, 0.05, 0.13, 0.2, 0.23, 0.2, 0.13, 0.05, 0.01}
         End If
 
-        Dim hasTobePair As Boolean
-        hasTobePair = False
-        has_to_be_paired = average_steps Mod 2
-        If has_to_be_paired = 0 Then
-            hasTobePair = True
-        End If
+        Dim hasTobePair As Boolean = (average_steps Mod 2 = 0)
         ' This runs one pass past the last point. That fits because y_smoth was declared with
         ' upper bound Count.
         For averages = 0 To Chart1.Series(series).Points.Count
@@ -530,12 +521,12 @@ Partial Public Class Form1
             For avg = Int(averages - (average_steps / 2)) To Int(averages + (average_steps / 2)) - 1
 
                 If avg >= 0 And avg < Chart1.Series(series).Points.Count Then
-                    summation = summation + Chart1.Series(series).Points(Int(avg)).YValues(0) * weights(i_ave)
+                    summation = summation + Chart1.Series(series).Points(avg).YValues(0) * weights(i_ave)
                     i_ave = i_ave + 1
                 Else
                     ' Indices before the start reuse the first point's Y.
                     If avg < 0 Then
-                        summation = summation + Chart1.Series(series).Points(Int(0)).YValues(0) * weights(i_ave)
+                        summation = summation + Chart1.Series(series).Points(0).YValues(0) * weights(i_ave)
                         i_ave = i_ave + 1
                     End If
                     ' Indices past the end reuse the last point's Y, so the end of the curve is

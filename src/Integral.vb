@@ -11,9 +11,8 @@ Module Integral
         Dim x, y As Double
         Dim i, k, n As Integer
         Dim xi, xf, yi, yf As Double
-        Dim indx As Boolean
         Dim delta1, delta2, suma As Double
-        Dim sumax1, sumax2, sumay1, sumay2, sumax1x2, sumax1x2y1y2 As Double
+        Dim sumax1, sumaxy, sumay1, sumay2, sumaxx, sumax1x2y1y2 As Double
 
 
         ' Modes are matched by exact text. If no branch matches, declive, intercept, Order and
@@ -86,9 +85,9 @@ Module Integral
             pos = DataPosition(serie, Val(Form1.TextBox1.Text))
 
             sumax1 = 0.0
-            sumax2 = 0.0
+            sumaxy = 0.0
             sumay1 = 0.0
-            sumax1x2 = 0.0
+            sumaxx = 0.0
 
             k = 0
 
@@ -107,17 +106,16 @@ Module Integral
 
                     sumax1 += x
                     sumay1 += y
-                    sumax2 += x * y
-                    sumax1x2 += x * x
+                    sumaxy += x * y
+                    sumaxx += x * x
                 End If
             Loop
 
 
             ' Least squares line through the k collected points: slope = (k*Sxy - Sx*Sy) / (k*Sxx
-            ' - Sx^2), intercept = (Sy - slope*Sx) / k. Here sumax2 holds Sxy and sumax1x2 holds
-            ' Sxx. Example: (1,1), (2,3), (3,5) give k=3, Sx=6, Sy=9, Sxy=22, Sxx=14, so slope =
-            ' 12/6 = 2 and intercept = (9-12)/3 = -1.
-            declive = (k * sumax2 - sumax1 * sumay1) / (k * sumax1x2 - sumax1 * sumax1)
+            ' - Sx^2), intercept = (Sy - slope*Sx) / k. Example: (1,1), (2,3), (3,5) give k=3,
+            ' Sx=6, Sy=9, Sxy=22, Sxx=14, so slope = 12/6 = 2 and intercept = (9-12)/3 = -1.
+            declive = (k * sumaxy - sumax1 * sumay1) / (k * sumaxx - sumax1 * sumax1)
             intercept = (sumay1 - declive * sumax1) / k
 
             ' want y = mx+b
@@ -130,9 +128,9 @@ Module Integral
             pos = DataPosition(serie, Val(Form1.TextBox3.Text))
 
             sumax1 = 0.0
-            sumax2 = 0.0
+            sumaxy = 0.0
             sumay1 = 0.0
-            sumax1x2 = 0.0
+            sumaxx = 0.0
 
             k = 0
 
@@ -148,15 +146,15 @@ Module Integral
 
                     sumax1 += x
                     sumay1 += y
-                    sumax2 += x * y
-                    sumax1x2 += x * x
+                    sumaxy += x * y
+                    sumaxx += x * x
 
                 End If
 
             Loop
 
 
-            declive = (k * sumax2 - sumax1 * sumay1) / (k * sumax1x2 - sumax1 * sumax1)
+            declive = (k * sumaxy - sumax1 * sumay1) / (k * sumaxx - sumax1 * sumax1)
             intercept = (sumay1 - declive * sumax1) / k
 
 
@@ -248,8 +246,7 @@ Module Integral
             'calls the Polynomial Fit procedure
 
             Order = CInt(Form1.ComboBox3.Text)
-            indx = False
-            PolyNomialCoef = LeastSquareFit(RawData, Order, indx)
+            PolyNomialCoef = LeastSquareFit(RawData, Order, False)
             Dim sp1, sp2 As Double
 
             ' The fitted polynomial is drawn across both segments, from the start of segment one

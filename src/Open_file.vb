@@ -16,7 +16,7 @@ Public Class Open_file
         Dim Filename() As String
         Dim Chk_filename() As String
         Dim iii, ic, jj, Kk As Integer
-        Dim Found, Full, CBC_ok As Boolean
+        Dim Found, Erros, CBC_ok As Boolean
         Dim Old_Files As String
         Old_Files = Filebox.Text
         IsCBC = False
@@ -36,10 +36,10 @@ Public Class Open_file
                 Load_Project(Filename(0), True, e)
                 Focus_OFF()
                 Me.Text = "EasyGraph 2.0 - " + Filename(0)
-                Scale_Format(Full)
-                If Full = True Then GoTo 10
+                Scale_Format(Erros)
+                If Erros = True Then GoTo 10
                 Form1.Enabled = True
-                Scale_Format(Full)
+                Scale_Format(Erros)
 
 
                 Dim str() As String = Split(Filename(0), ";")
@@ -145,7 +145,7 @@ Public Class Open_file
             Me.Text = "EasyGraph 2.0 - " + Filename(0)
             DataLine.Enabled = True
             Filebox.Refresh()
-            Scale_Format(Full)
+            Scale_Format(Erros)
             Auto_open_Click(sender, e)
             Exit Sub
         End If
@@ -243,8 +243,8 @@ Public Class Open_file
         ' put back after a successful load.
         If Filebox.Text = "c:\" Then Exit Sub
         Dim Header(1), File1() As String
-        Dim Column, jj As Integer
-        Dim Zero, Col_X, Col_Y As Integer
+        Dim LineNo, jj As Integer
+        Dim NFields, Col_X, Col_Y As Integer
         Dim KeyX, KeyY As String
         On Error GoTo 10
 
@@ -264,8 +264,8 @@ Public Class Open_file
 
 
             Dim currentRow As String()
-            Column = 0
-            Zero = 0
+            LineNo = 0
+            NFields = 0
             DataLine.Refresh()
             ' Val gives 0 for blank or non-numeric text, so the lists are left as they are until a
             ' positive line number is typed.
@@ -278,33 +278,33 @@ Public Class Open_file
             Button2.Enabled = False
             Focus_OFF()
 
-            ' Column counts the lines read. The labels are taken from line Label_Series, and the
-            ' field count of line DataLine decides the column list.
+            ' The labels are taken from line Label_Series, and the field count of line DataLine
+            ' decides the column list.
             While Not MyReader.EndOfData
 
                 currentRow = MyReader.ReadFields
-                Column = Column + 1
+                LineNo = LineNo + 1
                 If CheckUseLabels.Checked = True Then
                     ' Header is indexed from 1, like the column numbers, so it is sized one above
                     ' the field count.
-                    If Column = CInt(Label_Series.Text) Then Header = New String((UBound(currentRow) + 1)) {}
+                    If LineNo = CInt(Label_Series.Text) Then Header = New String(UBound(currentRow) + 1) {}
                 End If
 
-                Zero = 0
+                NFields = 0
                 If CheckUseLabels.Checked = True Then   ' 15/03/25 Opens a flat file with labels at line "Label_Series.text"
                     If Label_Series.Text = "" Then GoTo 20
 
                     For Each currentField As String In currentRow
                         If currentField IsNot "" Then
-                            Zero = Zero + 1
-                            If Column = CInt(Label_Series.Text) Then Header(Zero) = currentField
+                            NFields = NFields + 1
+                            If LineNo = CInt(Label_Series.Text) Then Header(NFields) = currentField
                         End If
                     Next
 
                 Else
                     For Each currentField As String In currentRow
                         If currentField IsNot "" Then
-                            Zero = Zero + 1
+                            NFields = NFields + 1
 
                         End If
                     Next
@@ -317,15 +317,15 @@ Public Class Open_file
                     Exit Sub
                 End If
 
-                If Column = CInt(DataLine.Text) Then
+                If LineNo = CInt(DataLine.Text) Then
                     ' A data line with fewer than two fields cannot give an X/Y pair, so the
                     ' pickers stay disabled.
-                    If Zero < 2 Then
+                    If NFields < 2 Then
                         MyReader.Close()
                         Exit Sub
                     End If
 
-                    For jj = 1 To Zero
+                    For jj = 1 To NFields
                         If CheckUseLabels.Checked = True Then
                             Xvalue_col.Items.Add(Header(jj))
                             Yvalue_col.Items.Add(Header(jj))
@@ -349,7 +349,7 @@ Public Class Open_file
                     test = Split(KeyY, " ")
                     If test.Count > 1 Then Col_Y = Val(test(1))
 
-                    If Col_X <= Zero And Col_Y <= Zero Then ''Found the right col_X and Col_Y, the table may have added/removes columns 
+                    If Col_X <= NFields And Col_Y <= NFields Then ''Found the right col_X and Col_Y, the table may have added/removes columns 
                         If CheckUseLabels.Checked = True Then
                             Xvalue_col.Text = Header(1)
                             Yvalue_col.Text = Header(2)
@@ -501,10 +501,10 @@ Public Class Open_file
         Dim RowCount, Last_Line, Col_X, Col_Y, NSeries, ip, i As Integer
         Dim XData(), YData() As Integer
         Dim X_Data_Array(), Y_Data_Array() As Double
-        Dim Full, Chage_Size As Boolean
+        Dim Full, Erros As Boolean
         Dim jj As Integer
         Dim iii, Kk As Integer
-        Dim Found, CBC_ok As Boolean
+        Dim Found, Reached As Boolean
         Dim str() As String
         Dim Rng As New System.Random()
 
@@ -795,7 +795,7 @@ Public Class Open_file
         End Try
 
         Try
-            Form_Plot_On(Chage_Size)
+            Form_Plot_On(Erros)
             ' These settings are read back in Open_file_Load the next time the dialog opens.
             SaveSetting("MyApp", "OpenFile", "DataLine", DataLine.Text)
             SaveSetting("MyApp", "OpenFile", "RadSpace", CStr(RadSpace.Checked))
@@ -816,12 +816,12 @@ Public Class Open_file
 
             Form1.Enabled = True
             Form1.Chart1.Refresh()
-            Form_On(Chage_Size)
-            ' Chage_Size is set by these calls. True ends with the error message and leaves the
+            Form_On(Erros)
+            ' Erros is set by these calls. True ends with the error message and leaves the
             ' dialog open, because Me.Hide is never reached.
-            If Chage_Size = True Then GoTo 30
-            Form1.Series_Size(Chage_Size)
-            If Chage_Size = True Then GoTo 30
+            If Erros = True Then GoTo 30
+            Form1.Series_Size(Erros)
+            If Erros = True Then GoTo 30
             Form1.Max_min_plot()
             Form1.ComboBox1.Text = "None" ' Visible but None Points/line
 
@@ -834,8 +834,8 @@ Public Class Open_file
 
 
 
-            Scale_Format(Chage_Size)
-            If Chage_Size = True Then GoTo 30
+            Scale_Format(Erros)
+            If Erros = True Then GoTo 30
             RichTextBox1.Clear()
             Filebox.Text = "c:\"
             Me.Hide()
@@ -882,10 +882,10 @@ Public Class Open_file
                     ' A path that is already listed moves to slot 1. Example, a path in slot 4:
                     ' from Kk 4 down to 2 each slot takes the one above, then slot 1 gets the
                     ' path, and slots 5 to 10 stay as they were.
-                    CBC_ok = False
+                    Reached = False
                     For Kk = 10 To 2 Step -1
-                        If str(iii) = File_Path(Kk) Then CBC_ok = True
-                        If CBC_ok = True Then File_Path(Kk) = File_Path(Kk - 1)
+                        If str(iii) = File_Path(Kk) Then Reached = True
+                        If Reached = True Then File_Path(Kk) = File_Path(Kk - 1)
                         'Putting it on top, and updating array.
                         'Need to check all elements in the path array.
 
@@ -982,7 +982,7 @@ Public Class Open_file
     ''' CBC files and two-column files it goes straight on into Done_Click.
     ''' </summary>
     Public Sub Auto_open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Auto_open.Click
-        Dim Full As Boolean
+        Dim Erros As Boolean
         Dim firstcount(100), iii, word As Integer
         Dim row1, Key As Integer
         Dim jj As Short
@@ -1155,7 +1155,7 @@ Public Class Open_file
         Exit Sub
 30:
         System.Threading.Thread.Sleep(50)
-        Scale_Format(Full)
+        Scale_Format(Erros)
         If firstcount(jj) = 2 Then
             Done_Click(sender, e)
         Else
@@ -1171,7 +1171,7 @@ Public Class Open_file
     End Sub
 
     Public Sub Open_Explorer_File(ByVal strFileName() As String, ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim Full As Boolean
+        Dim Erros As Boolean
         Dim splitfile(), Key As String
         Dim Use_File() As String
 
@@ -1212,8 +1212,8 @@ Public Class Open_file
                     Load_Project(strFileName(0), True, e)
                     Focus_OFF()
                     Me.Text = "EasyGraph 2.0 - " + strFileName(0)
-                    Scale_Format(Full)
-                    If Full = True Then
+                    Scale_Format(Erros)
+                    If Erros = True Then
                         error_i = 2
                         GoTo Error3
                     End If
@@ -1237,7 +1237,7 @@ Public Class Open_file
                     Filebox.Text = Use_File(0)
                     Filebox.Refresh()
                     Auto_open_Click(sender, e)
-                    Scale_Format(Full)
+                    Scale_Format(Erros)
 
                     Exit Sub
 
@@ -1275,7 +1275,7 @@ Public Class Open_file
             Check_Col_Num()   ' Checks number of numbers per line ... returns the col num.
             Auto_open_Click(sender, e)
 
-            Scale_Format(Full)
+            Scale_Format(Erros)
 
         Catch ex As Exception
             error_i = 2

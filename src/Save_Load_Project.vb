@@ -33,12 +33,8 @@ Module Save_Load_Project
         myBW.Write(Second)
         myBW.Write(ntotal)
 
-        Dim Xpts(), Ypts() As Double
-
         With Form1
             For i = 1 To CountSeries
-                ReDim Xpts(.Chart1.Series(SeriesName(i)).Points.Count)
-                ReDim Ypts(.Chart1.Series(SeriesName(i)).Points.Count)
                 For k = 0 To npts(i)
                     myBW.Write(.Chart1.Series(SeriesName(i)).Points(k).XValue)
                     myBW.Write(.Chart1.Series(SeriesName(i)).Points(k).YValues(0))
@@ -113,8 +109,8 @@ Module Save_Load_Project
         Dim fs_in As System.IO.FileStream
         fs_in = New System.IO.FileStream(file, IO.FileMode.Open)
 
-        Dim myBW As System.IO.BinaryReader
-        myBW = New System.IO.BinaryReader(fs_in)
+        Dim myBR As System.IO.BinaryReader
+        myBR = New System.IO.BinaryReader(fs_in)
 
         ' Set after the stream is opened, so a missing or locked file throws to the caller instead
         ' of reaching label 10.
@@ -123,7 +119,7 @@ Module Save_Load_Project
         Form1.Series_list.Items.Clear()
         Dim j, LastP As Integer
         Dim Scale As Decimal
-        Dim nSeries As Integer = myBW.ReadInt32()
+        Dim nSeries As Integer = myBR.ReadInt32()
         ' A count past any array's upper bound raises error 9 and jumps to label 10 before any
         ' array is written.
         If nSeries < 0 OrElse nSeries > UBound(SeriesName) OrElse nSeries > UBound(MaxY) OrElse
@@ -134,21 +130,21 @@ Module Save_Load_Project
         CountSeries = nSeries
 
         For i = 1 To CountSeries
-            SeriesName(i) = myBW.ReadString()
-            MaxY(i) = myBW.ReadDouble()
-            MinY(i) = myBW.ReadDouble()
-            NPoints(i) = myBW.ReadInt32()
-            Secondary(i) = myBW.ReadBoolean()
-            chtColor(i) = Code2color(myBW.ReadInt16())
+            SeriesName(i) = myBR.ReadString()
+            MaxY(i) = myBR.ReadDouble()
+            MinY(i) = myBR.ReadDouble()
+            NPoints(i) = myBR.ReadInt32()
+            Secondary(i) = myBR.ReadBoolean()
+            chtColor(i) = Code2color(myBR.ReadInt16())
         Next i
 
-        max = myBW.ReadDouble()
-        min = myBW.ReadDouble()
+        max = myBR.ReadDouble()
+        min = myBR.ReadDouble()
         ' Read back as Int16 and Int64, so the values Save_Project writes for Finput and ntotal
         ' must stay 2 and 8 bytes wide.
-        Finput = myBW.ReadInt16()
-        Second = myBW.ReadBoolean()
-        ntotal = myBW.ReadInt64()
+        Finput = myBR.ReadInt16()
+        Second = myBR.ReadBoolean()
+        ntotal = myBR.ReadInt64()
 
         ' Series.Add throws on a duplicate name, which sends a file with repeated series names to
         ' the error handler.
@@ -168,27 +164,27 @@ Module Save_Load_Project
             End If
             j = 0
             Do Until j > LastP
-                Form1.Chart1.Series(SeriesName(i)).Points.AddXY(myBW.ReadDouble(), myBW.ReadDouble())
+                Form1.Chart1.Series(SeriesName(i)).Points.AddXY(myBR.ReadDouble(), myBR.ReadDouble())
                 j = j + 1
             Loop
         Next i
         With Form1
-            .RadioLine.Checked = myBW.ReadBoolean()
-            .RadioColumn.Checked = myBW.ReadBoolean()
-            .RadioSpline.Checked = myBW.ReadBoolean()
-            .RadioScatter.Checked = myBW.ReadBoolean()
-            .LineDot.Checked = myBW.ReadBoolean()
-            .CheckBox1.Checked = myBW.ReadBoolean()
-            .CheckInvX.Checked = myBW.ReadBoolean()
-            .CheckInvY.Checked = myBW.ReadBoolean()
-            .HooverLine.Checked = myBW.ReadBoolean()
-            .Point_Type.Text = myBW.ReadString()
-            .ComboLegend.Text = myBW.ReadString()
-            .ComboXscale.Text = myBW.ReadString()
-            .ComboYscale.Text = myBW.ReadString()
-            .ComboGrid.Text = myBW.ReadString()
+            .RadioLine.Checked = myBR.ReadBoolean()
+            .RadioColumn.Checked = myBR.ReadBoolean()
+            .RadioSpline.Checked = myBR.ReadBoolean()
+            .RadioScatter.Checked = myBR.ReadBoolean()
+            .LineDot.Checked = myBR.ReadBoolean()
+            .CheckBox1.Checked = myBR.ReadBoolean()
+            .CheckInvX.Checked = myBR.ReadBoolean()
+            .CheckInvY.Checked = myBR.ReadBoolean()
+            .HooverLine.Checked = myBR.ReadBoolean()
+            .Point_Type.Text = myBR.ReadString()
+            .ComboLegend.Text = myBR.ReadString()
+            .ComboXscale.Text = myBR.ReadString()
+            .ComboYscale.Text = myBR.ReadString()
+            .ComboGrid.Text = myBR.ReadString()
 
-            .ComboBackgroud.Text = myBW.ReadString()
+            .ComboBackgroud.Text = myBR.ReadString()
         End With
 
         ' Estado is rebuilt from the loaded Secondary flags before the axis titles are read,
@@ -202,21 +198,21 @@ Module Save_Load_Project
         Next i
         With Form1
             ' Line sizes below 0.25 load as 1.
-            Scale = CDec(myBW.ReadDouble())
+            Scale = CDec(myBR.ReadDouble())
             If Scale < 0.25 Then
                 .LineSize.Value = 1
             Else
                 .LineSize.Value = Scale
             End If
-            .CheckHighlight.Checked = myBW.ReadBoolean()
-            .Chart1.ChartAreas(0).AxisX.Title = myBW.ReadString()
-            .Chart1.ChartAreas(0).AxisY.Title = myBW.ReadString()
-            If Estado Then .Chart1.ChartAreas(0).AxisY2.Title = myBW.ReadString()
-            .ComboFont.Text = myBW.ReadString()
-            .ComboSize.Text = myBW.ReadDouble()
-            .ComboGrid.Text = myBW.ReadString()
-            .ComboBackgroud.Text = myBW.ReadString()
-            .RichTextBox1.Text = myBW.ReadString()
+            .CheckHighlight.Checked = myBR.ReadBoolean()
+            .Chart1.ChartAreas(0).AxisX.Title = myBR.ReadString()
+            .Chart1.ChartAreas(0).AxisY.Title = myBR.ReadString()
+            If Estado Then .Chart1.ChartAreas(0).AxisY2.Title = myBR.ReadString()
+            .ComboFont.Text = myBR.ReadString()
+            .ComboSize.Text = myBR.ReadDouble()
+            .ComboGrid.Text = myBR.ReadString()
+            .ComboBackgroud.Text = myBR.ReadString()
+            .RichTextBox1.Text = myBR.ReadString()
 
         End With
 
@@ -225,25 +221,25 @@ Module Save_Load_Project
         Dim va1, va2 As Double
 
         For i = 1 To CountSeries
-            MaxX(i) = myBW.ReadDouble()
-            MinX(i) = myBW.ReadDouble()
+            MaxX(i) = myBR.ReadDouble()
+            MinX(i) = myBR.ReadDouble()
         Next i
-        MaxXTot = myBW.ReadDouble()
-        MinXTot = myBW.ReadDouble()
+        MaxXTot = myBR.ReadDouble()
+        MinXTot = myBR.ReadDouble()
 
-        va1 = myBW.ReadDouble()
-        va2 = myBW.ReadDouble()
+        va1 = myBR.ReadDouble()
+        va2 = myBR.ReadDouble()
 
         ' Saved maximum first, then minimum; Zoom takes the minimum first.
         Form1.Chart1.ChartAreas(0).AxisY.ScaleView.Zoom(va2, va1)
 
-        va1 = myBW.ReadDouble()
-        va2 = myBW.ReadDouble()
+        va1 = myBR.ReadDouble()
+        va2 = myBR.ReadDouble()
 
         Form1.Chart1.ChartAreas(0).AxisX.ScaleView.Zoom(va2, va1)
 
         For i = 1 To CountSeries
-            Form1.Drawitems_series((i))
+            Form1.Drawitems_series(i)
         Next i
 
         Call Form_Plot_On(flag)
@@ -259,7 +255,7 @@ Module Save_Load_Project
         Call Scale_Format(flag)
         If flag = True Then GoTo 20
 
-        myBW.Close()
+        myBR.Close()
         fs_in.Close()
         ' Only when temp is True do the title, the project's file name and the temporary-file record change.
         If temp Then Form1.Text = "EasyGraph 2.0 - " & file
@@ -285,11 +281,11 @@ Module Save_Load_Project
         Call Form1.Series_Size(flag)
         If flag = True Then GoTo 20
 
-        myBW.Close()
+        myBR.Close()
         fs_in.Close()
         MsgBox("Error opening the file!", vbCritical)
         Exit Sub
-20:     myBW.Close()
+20:     myBR.Close()
         fs_in.Close()
         MsgBox("Error opening the file!", vbCritical)
 

@@ -9,13 +9,13 @@ Public Class Split_Menu
         Me.Close()
     End Sub
 
-    Private Sub Xi_TextChanged(sender As Object, e As EventArgs) Handles Xi.DoubleClick
+    Private Sub Xi_DoubleClick(sender As Object, e As EventArgs) Handles Xi.DoubleClick
         ' Str leaves a leading space for positive numbers, and Val reads it back in Split_Data.
         Xi.Text = Str(x_pos)
     End Sub
 
 
-    Private Sub Xf_TextChanged(sender As Object, e As EventArgs) Handles xf.DoubleClick
+    Private Sub Xf_DoubleClick(sender As Object, e As EventArgs) Handles xf.DoubleClick
         xf.Text = Str(x_pos)
     End Sub
 
@@ -42,13 +42,13 @@ Public Class Split_Menu
         Dim SeriesChart As DataVisualization.Charting.Series
         Dim serie As String
         Dim Np As Integer
-        Dim Yi As Double()
-        Dim Yk As Double()
+        Dim XData As Double()
+        Dim YData As Double()
         Dim ii As Integer
         Dim jj As Integer
         Dim x_lim As Double
-        Dim x_1i As Double
-        Dim x_2f As Double
+        Dim max_x As Double
+        Dim min_x As Double
         Dim ymax As Double
         Dim ymin As Double
         Dim SerieNo As Integer
@@ -61,7 +61,7 @@ Public Class Split_Menu
         SeriesChart = Form1.Chart1.Series(Series_List_Split.Text)
         With Form1
 
-            serie = Convert.ToString(Series_List_Split.Text)
+            serie = Series_List_Split.Text
             '
             ' Put data in an array
             '
@@ -69,11 +69,11 @@ Public Class Split_Menu
             ' Np is kept here because Remove_Serie later shifts the NPoints entries.
             Np = NPoints(SerieNo)
             ' ReDim takes an upper bound, so each array holds NPoints + 1 entries.
-            ReDim Yi(NPoints(SerieNo))
-            ReDim Yk(NPoints(SerieNo))
+            ReDim XData(NPoints(SerieNo))
+            ReDim YData(NPoints(SerieNo))
             For ii = 0 To NPoints(SerieNo) - 1
-                Yi(ii) = .Chart1.Series(serie).Points(ii).XValue
-                Yk(ii) = .Chart1.Series(serie).Points(ii).YValues(0)
+                XData(ii) = .Chart1.Series(serie).Points(ii).XValue
+                YData(ii) = .Chart1.Series(serie).Points(ii).YValues(0)
             Next ii
 
             ''
@@ -109,45 +109,45 @@ Public Class Split_Menu
             ii = 0
             ' With CheckBox1 checked, each part is shifted by its own first x. Example: x from 5
             ' to 20 split at 12 turns the left points 5..12 into 0..7.
-            xseries = Yi(ii)
+            xseries = XData(ii)
             ' The loop runs at least once, so the first point always goes left. It stops at the
             ' first x above x_lim, so a point exactly at x_lim stays on the left, or after the last
             ' point, which leaves the right part empty. Points are read in stored order.
             Do
                 If CheckBox1.Checked = False Then
-                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(Yi(ii), Yk(ii))
+                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(XData(ii), YData(ii))
                 Else
-                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(Yi(ii) - xseries, Yk(ii))
+                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(XData(ii) - xseries, YData(ii))
                 End If
                 ' check limits of x and y values
                 If ii = 0 Then
-                    x_1i = Yi(ii)
-                    x_2f = Yi(ii)
-                    ymax = Yk(ii)
-                    ymin = Yk(ii)
+                    max_x = XData(ii)
+                    min_x = XData(ii)
+                    ymax = YData(ii)
+                    ymin = YData(ii)
                 Else
-                    ' x_1i tracks the largest x and x_2f the smallest. Both come from unshifted
-                    ' values even when the points are drawn shifted.
-                    If x_1i < Yi(ii) Then
-                        x_1i = Yi(ii)
+                    ' The x limits come from unshifted values even when the points are drawn
+                    ' shifted.
+                    If max_x < XData(ii) Then
+                        max_x = XData(ii)
                     End If
-                    If x_2f > Yi(ii) Then
-                        x_2f = Yi(ii)
+                    If min_x > XData(ii) Then
+                        min_x = XData(ii)
                     End If
-                    If ymax < Yk(ii) Then
-                        ymax = Yk(ii)
+                    If ymax < YData(ii) Then
+                        ymax = YData(ii)
                     End If
-                    If ymin > Yk(ii) Then
-                        ymin = Yk(ii)
+                    If ymin > YData(ii) Then
+                        ymin = YData(ii)
                     End If
                 End If
                 ii = ii + 1
-            Loop Until ii = Np OrElse Yi(ii) > x_lim
+            Loop Until ii = Np OrElse XData(ii) > x_lim
             ' save limits of the new series
             MaxY(CountSeries) = ymax
             MinY(CountSeries) = ymin
-            MaxX(CountSeries) = x_1i
-            MinX(CountSeries) = x_2f
+            MaxX(CountSeries) = max_x
+            MinX(CountSeries) = min_x
             NPoints(CountSeries) = ii
             ''
             ''Add second portion of the series
@@ -172,32 +172,32 @@ Public Class Split_Menu
                 ii = iposition
             End If
             ' The right part gets the same shift, so points 13..20 become 0..7.
-            xseries = Yi(ii)
+            xseries = XData(ii)
             jj = 0
             For ii = ii To Np - 1
                 If CheckBox1.Checked = False Then
-                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(Yi(ii), Yk(ii))
+                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(XData(ii), YData(ii))
                 Else
-                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(Yi(ii) - xseries, Yk(ii))
+                    .Chart1.Series(SeriesName(CountSeries)).Points.AddXY(XData(ii) - xseries, YData(ii))
                 End If
                 ' check limits of x and y values
                 If jj = 0 Then
-                    x_1i = Yi(ii)
-                    x_2f = Yi(ii)
-                    ymax = Yk(ii)
-                    ymin = Yk(ii)
+                    max_x = XData(ii)
+                    min_x = XData(ii)
+                    ymax = YData(ii)
+                    ymin = YData(ii)
                 Else
-                    If x_1i < Yi(ii) Then
-                        x_1i = Yi(ii)
+                    If max_x < XData(ii) Then
+                        max_x = XData(ii)
                     End If
-                    If x_2f > Yi(ii) Then
-                        x_2f = Yi(ii)
+                    If min_x > XData(ii) Then
+                        min_x = XData(ii)
                     End If
-                    If ymax < Yk(ii) Then
-                        ymax = Yk(ii)
+                    If ymax < YData(ii) Then
+                        ymax = YData(ii)
                     End If
-                    If ymin > Yk(ii) Then
-                        ymin = Yk(ii)
+                    If ymin > YData(ii) Then
+                        ymin = YData(ii)
                     End If
                 End If
                 jj = jj + 1
@@ -205,8 +205,8 @@ Public Class Split_Menu
             ' save limits of the new series
             MaxY(CountSeries) = ymax
             MinY(CountSeries) = ymin
-            MaxX(CountSeries) = x_1i
-            MinX(CountSeries) = x_2f
+            MaxX(CountSeries) = max_x
+            MinX(CountSeries) = min_x
             NPoints(CountSeries) = jj
             '
             ' Get total points and limits of all series
