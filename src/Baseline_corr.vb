@@ -28,7 +28,7 @@ Module Baseline_corr
         Dim spltAr() As String
         Dim dbl_yi As Double
         Dim Dbl_xi As Double
-        Dim i As Short = CShort(Int(Form1.ListBox1.Items.Count))
+        Dim i As Short = Form1.ListBox1.Items.Count
         Dim j As Short
 
         For n = 0 To Form1.ListBox1.Items.Count - 1
@@ -131,7 +131,7 @@ Module Baseline_corr
             If .BSType.Text = "Polynomial" Then
                 temp = 0
                 For i As Integer = 0 To order
-                    temp = temp + PolyNomialCoef(i) * Math.Pow(xi, CDbl(i))
+                    temp = temp + PolyNomialCoef(i) * Math.Pow(xi, i)
                 Next
             ElseIf .BSType.Text = "Straight Lines" Then
                 ' Before the first marked point, the line runs to the axis minimum at the mean y

@@ -252,8 +252,8 @@ Module Common
         ' The axes are recalculated first, so the view limits read below match the data now
         ' plotted.
         Form1.Chart1.ChartAreas(0).RecalculateAxesScale()
-        Maximo = Val(Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMaximum)
-        Minimo = Val(Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMinimum)
+        Maximo = Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMaximum
+        Minimo = Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMinimum
         ' The label format follows the visible span. For example, a span of 0.05 gives "0.0000", a
         ' span of 5 gives "0.00", and a span above 100000 or at most 0.001 switches to scientific
         ' notation.
@@ -275,8 +275,8 @@ Module Common
             Form1.Chart1.ChartAreas(0).AxisY.LabelStyle.Format = "0.00E00"
         End If
 
-        Maximo = Val(Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMaximum)
-        Minimo = Val(Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMinimum)
+        Maximo = Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMaximum
+        Minimo = Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMinimum
 
         If Math.Abs(Maximo - Minimo) > 100000 Then
             Form1.Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "0.00E00"

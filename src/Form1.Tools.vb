@@ -273,7 +273,7 @@ L0:
 				Exit Sub
 			End If
 		End If
-		IPoint = DataPosition(Series_list.Text, Val(x_pos))
+		IPoint = DataPosition(Series_list.Text, x_pos)
 		' IPoint is clamped to 1 .. Count - 2 so that IPoint - 1 and IPoint + 1 are valid indices.
 		If IPoint > Chart1.Series(Series_list.Text).Points.Count - 2 Then IPoint = Chart1.Series(Series_list.Text).Points.Count - 2
 		If IPoint < 1 Then IPoint = 1
@@ -593,7 +593,7 @@ L0:
 			Call Compute_Intercept(False)
 		End If
 		' The label shows the slider value divided by 100, for example 35 gives "0.35".
-		Label27.Text = Convert.ToString(FormatNumber(Val(Sensitivity.Value) / 100, 2))
+		Label27.Text = FormatNumber(Sensitivity.Value / 100, 2)
 	End Sub
 
 	Private Sub UseRange_CheckedChanged(sender As Object, e As EventArgs) Handles UseRange.CheckedChanged
@@ -671,7 +671,7 @@ L0:
 		If CheckBox2.Checked = True Then
 			Call Compute_Intercept(False)
 		End If
-		Label28.Text = Convert.ToString(FormatNumber(Val(TrackBar1.Value) / 100, 2))
+		Label28.Text = FormatNumber(TrackBar1.Value / 100, 2)
 	End Sub
 
 	Private Sub refhorizontal_DoubleClick(sender As Object, e As EventArgs) Handles refhorizontal.DoubleClick

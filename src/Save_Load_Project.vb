@@ -84,10 +84,10 @@ Module Save_Load_Project
 
         ' Written Y maximum, Y minimum, X maximum, X minimum; Load_Project reads them in that
         ' order.
-        myBW.Write(Val(Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMaximum))
-        myBW.Write(Val(Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMinimum))
-        myBW.Write(Val(Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMaximum))
-        myBW.Write(Val(Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMinimum))
+        myBW.Write(Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMaximum)
+        myBW.Write(Form1.Chart1.ChartAreas(0).AxisY.ScaleView.ViewMinimum)
+        myBW.Write(Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMaximum)
+        myBW.Write(Form1.Chart1.ChartAreas(0).AxisX.ScaleView.ViewMinimum)
 
         ' Runs before the writer is closed, so the recent list is updated even though the file is
         ' still open.

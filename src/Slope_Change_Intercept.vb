@@ -56,14 +56,14 @@ Module Slope_Change_Intercept
             i = 0
             ' The cursor step splits the X range into Sensitivity.Value parts, e.g. range 10 with
             ' value 50 gives Incr 0.2 and 50 positions.
-            Incr = (Math.Abs(Xmax - Xmin)) / (Int(.Sensitivity.Value))
+            Incr = Math.Abs(Xmax - Xmin) / .Sensitivity.Value
 
             'Optimization of break point detection using sensitivity control
             Numpoint5 = DataPosition(listch, Xmin)
             ' Sentinel error; if it survives the loop, no position had enough points on both
             ' sides.
             Erro = 1.0E+100
-            Sensitivity = Val(.TrackBar1.Value)
+            Sensitivity = .TrackBar1.Value
             ' This is the gap, in cursor steps, left between the two segments, and equals
             ' TrackBar1 × Sensitivity.Value / 100, truncated. For example, 10 × 50 / 100 gives 5
             ' steps, i.e. 1.0 in X.
@@ -83,18 +83,18 @@ Module Slope_Change_Intercept
                 Err = 0
 
                 For x3 = Numpoint5 To .Chart1.Series(listch).Points.Count - 1
-                    x4 = .Chart1.Series(listch).Points(CInt(x3)).XValue
-                    Y_onset = .Chart1.Series(listch).Points(CInt(x3)).YValues(0)
+                    x4 = .Chart1.Series(listch).Points(x3).XValue
+                    Y_onset = .Chart1.Series(listch).Points(x3).YValues(0)
                     'X(y)
                     If x4 > x1 And x4 < pr Then
-                        X(1, CInt(Numero(1))) = x4
-                        Y(1, CInt(Numero(1))) = Y_onset
+                        X(1, Numero(1)) = x4
+                        Y(1, Numero(1)) = Y_onset
                         Numero(1) += 1
                     End If
 
                     If x4 > pra And x4 < x2 Then
-                        X(2, CInt(Numero(2))) = x4
-                        Y(2, CInt(Numero(2))) = Y_onset
+                        X(2, Numero(2)) = x4
+                        Y(2, Numero(2)) = Y_onset
                         Numero(2) += 1
                     End If
                 Next
@@ -195,16 +195,16 @@ Module Slope_Change_Intercept
         For l = 0 To numpoints - 1
 
             Num += 1
-            sumx = sumx + X(CInt((linha)), CInt(l))   'Soma X
-            sumy = sumy + Y(CInt((linha)), CInt(l))   'Soma Y
-            sumxy = sumxy + (X(CInt((linha)), CInt(l)) * Y(CInt((linha)), CInt(l)))    'Soma (x*y)
-            sumxq = sumxq + (X(CInt((linha)), CInt(l)) * X(CInt((linha)), CInt(l)))   'Soma X*X
+            sumx = sumx + X(linha, l)   'Soma X
+            sumy = sumy + Y(linha, l)   'Soma Y
+            sumxy = sumxy + (X(linha, l) * Y(linha, l))    'Soma (x*y)
+            sumxq = sumxq + (X(linha, l) * X(linha, l))   'Soma X*X
 
         Next l
 
         'Regress??o Linear
-        Slope(CInt((linha))) = (Num * sumxy - sumx * sumy) / (Num * sumxq - sumx * sumx)
-        Intercept(CInt((linha))) = (sumy - Slope(CInt((linha))) * sumx) / Num
+        Slope(linha) = (Num * sumxy - sumx * sumy) / (Num * sumxq - sumx * sumx)
+        Intercept(linha) = (sumy - Slope(linha) * sumx) / Num
 
 
     End Sub
