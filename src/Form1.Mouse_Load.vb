@@ -537,7 +537,7 @@ Partial Public Class Form1
 10:
     End Sub
 
-    Private Sub CmbSysColor_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles ComboGrid.DrawItem
+    Private Sub ComboGrid_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles ComboGrid.DrawItem
         '------------------------------------------------------------------------
         'Handles The Drawing of the combobox item to get color shape for grid color
         '------------------------------------------------------------------------
@@ -561,7 +561,7 @@ Partial Public Class Form1
 10:
     End Sub
 
-    Private Sub CmbSysColor1_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles ComboBackgroud.DrawItem
+    Private Sub ComboBackgroud_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs) Handles ComboBackgroud.DrawItem
         '------------------------------------------------------------------------
         'Handles The Drawing of the combobox item to get color shape for background color
         '------------------------------------------------------------------------

@@ -175,8 +175,8 @@ Partial Public Class Form1
         ' Zoom is reset because the loaded step may have different ranges than the current view.
         Chart1.ChartAreas(0).AxisX.ScaleView.ZoomReset()
         Chart1.ChartAreas(0).AxisY.ScaleView.ZoomReset()
-        Dim Labels_on As Boolean
-        Scale_Format(Labels_on)
+        Dim Erros As Boolean
+        Scale_Format(Erros)
     End Sub
     Private Sub Redo_Click(sender As Object, e As EventArgs) Handles redo.Click
 

@@ -20,7 +20,7 @@ Module Slope_Change_Intercept
         Dim Xmin0 As Double, Xmax0 As Double, i As Integer, Sensitivity As Double, run_sen As Double
         Dim Xmin As Double, Xmax As Double, Ymin As Double, Ymax As Double, Incr As Double, Incra As Double
         Dim listch As String = Form1.Series_list.Text
-        Dim Numpoint5 As Long, x1 As Double, x2 As Double, x3 As Long, x4 As Double
+        Dim FirstPoint As Long, x1 As Double, x2 As Double, x3 As Long, x4 As Double
         Dim Err As Double, Erro As Double, X_onset As Double, Y_onset As Double, pr As Double, pra As Double
         Dim Position As Double
 
@@ -59,7 +59,7 @@ Module Slope_Change_Intercept
             Incr = Math.Abs(Xmax - Xmin) / .Sensitivity.Value
 
             'Optimization of break point detection using sensitivity control
-            Numpoint5 = DataPosition(listch, Xmin)
+            FirstPoint = DataPosition(listch, Xmin)
             ' Sentinel error; if it survives the loop, no position had enough points on both
             ' sides.
             Erro = 1.0E+100
@@ -82,7 +82,7 @@ Module Slope_Change_Intercept
                 pra = Xmin + (Position + Sensitivity) * Incr
                 Err = 0
 
-                For x3 = Numpoint5 To .Chart1.Series(listch).Points.Count - 1
+                For x3 = FirstPoint To .Chart1.Series(listch).Points.Count - 1
                     x4 = .Chart1.Series(listch).Points(x3).XValue
                     Y_onset = .Chart1.Series(listch).Points(x3).YValues(0)
                     'X(y)
