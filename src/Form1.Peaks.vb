@@ -3,11 +3,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Form1
     Inherits Form
 
-#Region "-------  Declarations"
-
-    'Required by the Windows Form Designer
-
-#End Region
 #Region "-------------FindPeaks"
     Public Sub FindPeaks()
         Dim XT As Double, YT As Double

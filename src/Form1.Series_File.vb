@@ -495,7 +495,6 @@ Partial Public Class Form1
         Chart1.ChartAreas(0).AxisY2.ScrollBar.Enabled = Y2SB
     End Sub
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveToolStripMenuItem.Click
-        Dim strResults As Integer
         With SaveFileDialog1
             .FileName = ""
             .Title = "Save Project"
@@ -507,8 +506,6 @@ Partial Public Class Form1
             strFileName = .FileName
 
         End With
-
-        If strResults = vbNo Then Exit Sub
 
         Save_Project(strFileName)
         Me.Text = "EasyGraph 2.0 - " & strFileName

@@ -293,9 +293,9 @@ Module Integral
 
         Dim pos As Integer
         Dim serie As String
-        Dim x, y, integ_base, integ_tot, xant, yant, yj, xj, yjmax, yjmin, delta1, delta2 As Double
+        Dim x, y, integ_base, integ_tot, yjmax, yjmin As Double
         Dim yj1, xj1 As Double
-        Dim intervalos, i, j, k As Integer
+        Dim i, k As Integer
 
 
         integ_tot = 0.0

@@ -187,7 +187,7 @@ Public Class Open_file
     Public Sub Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim FILE As String
         Dim CurrentLine As String
-        Dim Files(), Str() As String
+        Dim Files() As String
         Dim RowCount As Integer
         ' The flag is reset for each file, so a preset found in an earlier file does not carry
         ' over.
@@ -493,15 +493,13 @@ Public Class Open_file
     ''' and updates the recent-files list.
     ''' </summary>
     Private Sub Done_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Done.Click
-        Dim CurrentLine, Cmdline As String
-        Dim numChar, TotalSeries As Integer
-        Dim KeyX, KeyY As String
+        Dim TotalSeries As Integer
         Dim jk As Integer
-        Dim DATA(), File(), New_Series_Name, Key() As String
-        Dim RowCount, Last_Line, Col_X, Col_Y, NSeries, ip, i As Integer
+        Dim File(), Key() As String
+        Dim RowCount, Last_Line, NSeries, ip, i As Integer
         Dim XData(), YData() As Integer
         Dim X_Data_Array(), Y_Data_Array() As Double
-        Dim Full, Erros As Boolean
+        Dim Erros As Boolean
         Dim jj As Integer
         Dim iii, Kk As Integer
         Dim Found, Reached As Boolean
@@ -1172,7 +1170,7 @@ Public Class Open_file
 
     Public Sub Open_Explorer_File(ByVal strFileName() As String, ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim Erros As Boolean
-        Dim splitfile(), Key As String
+        Dim Key As String
         Dim Use_File() As String
 
         Dim iii, ic As Integer

@@ -17,8 +17,8 @@ Module Slope_Change_Intercept
     Sub Compute_Intercept(ByVal result As Boolean)
 
         'Automatic break point detection using a slope change criteria
-        Dim Xmin0 As Double, Xmax0 As Double, i As Integer, Sensitivity As Double, run_sen As Double
-        Dim Xmin As Double, Xmax As Double, Ymin As Double, Ymax As Double, Incr As Double, Incra As Double
+        Dim i As Integer, Sensitivity As Double
+        Dim Xmin As Double, Xmax As Double, Ymin As Double, Ymax As Double, Incr As Double
         Dim listch As String = Form1.Series_list.Text
         Dim FirstPoint As Long, x1 As Double, x2 As Double, x3 As Long, x4 As Double
         Dim Err As Double, Erro As Double, X_onset As Double, Y_onset As Double, pr As Double, pra As Double
@@ -183,7 +183,6 @@ Module Slope_Change_Intercept
 
         Dim sumxy As Double, sumx As Double, sumy As Double
         Dim sumxq As Double, Num As Long
-        Dim tp As Double, tt As Double
         Dim l As Double
 
         sumx = 0
@@ -232,7 +231,6 @@ Module Slope_Change_Intercept
 
     Sub Desenha_retas(ByVal x_mi As Double, ByVal x_ma As Double, ByVal y_mi As Double, ByVal y_ma As Double)
         Dim incra As Double, x1 As Double, y1 As Double, y2 As Double
-        Dim x2 As Double
 
             'Desenha a reta 1
             If Form1.Series_Exist("Line 1") Then
